@@ -1,0 +1,36 @@
+Option Explicit On
+Option Strict On
+Imports Zmanim_Info_2013
+
+Module ModOldRelayProperties
+
+    Public DtRelayPropertiesOld As DataTable
+    Public Sub SaveRelayProperties(ByVal FileName As String, ByVal DT As DataTable)
+        SaveSimpleDataTable_Old(FileName, DT)
+    End Sub
+    Private Function CreateNewTable() As DataTable
+        Dim DT As New DataTable
+        With DT
+            Dim i As Int16
+            For i = 0 To 31
+                .Columns.Add(i.ToString, GetType(String))
+            Next
+            .TableName = ""
+        End With
+        Return DT
+    End Function
+    Private Function NewDataRowRelayProperties(ByVal DT As DataTable, ByVal RelayIndex As Int16) As DataRow
+        Dim DR As DataRow = DT.NewRow
+        With DR
+            Dim i As Int16
+            For i = 0 To 7
+                .Item(i) = "SCH"
+                .Item(i + 8) = "Rel-" & RelayIndex.ToString
+            Next
+
+        End With
+        NewDataRowRelayProperties = DR
+    End Function
+
+
+End Module
