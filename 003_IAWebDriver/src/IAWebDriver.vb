@@ -112,7 +112,7 @@ Public Class IAWebDriver
             If ServerStream.CanRead Then
                 ' Only one read is made. Whatever part of the reply has arrived when it completes
                 ' is all that gets decoded.
-                Dim srAR As IAsyncResult = ServerStream.BeginRead(ReceivedBytes, 0, ClientSocket.ReceiveBufferSize, Nothing, Nothing)
+                Dim srAR As IAsyncResult = ServerStream.BeginRead(ReceivedBytes, 0, ReceivedBytes.Length, Nothing, Nothing)
                 rBRes = srAR.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(initTimeout))
             Else
                 rBRes = False
