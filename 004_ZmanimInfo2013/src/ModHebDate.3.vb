@@ -61,7 +61,7 @@ Partial Public Module ModHebDate
         Hd = HebDate.Day
         Hrs = HebDate.Hours
     End Sub
-    Public Function HebDateToJd(ByVal HebDate As Hebrew_Date, ByVal TimeZone As Single) As Double
+    Public Function HebDateToJd(ByVal HebDate As Hebrew_Date, Optional ByVal TimeZone As Single = 0) As Double
         If JdFirstDayOfYear(1) = 0 Then SetJdFirstDayOfYear()
         Dim Hm As Short
         Dim JDay As Double
@@ -111,7 +111,7 @@ Partial Public Module ModHebDate
         Return JdToDay(JD, TimeZone)
     End Function
 
-    Public Function HebrewDate(ByVal Hy As Short, ByVal Hm As Short, ByVal Hd As Short, ByVal Hrs As Double) As Hebrew_Date
+    Public Function HebrewDate(ByVal Hy As Short, ByVal Hm As Short, ByVal Hd As Short, Optional ByVal Hrs As Double = 0) As Hebrew_Date
         Dim HebDate As Hebrew_Date
         HebDate.Year = Hy
         HebDate.Month = Hm
@@ -186,7 +186,7 @@ Partial Public Module ModHebDate
         str1 = dvDescriptionDictionary.Sort
         If I >= 0 Then
             Select Case SelLanguage
-                Case ModMain.eLanguage.hebrew
+                Case cLanguage.Hebrew
                     Return dvDescriptionDictionary.Item(I)("Hebrew").ToString.Trim
                 Case Else
                     Return dvDescriptionDictionary.Item(I)("English").ToString.Trim
@@ -323,9 +323,9 @@ Partial Public Module ModHebDate
     End Function
     Public Function HebMonthNameLang(ByVal Hyear As Short, ByVal Hmonth As Short, ByVal Lang As Byte) As String
         Select Case Lang
-            Case ELanguage.hebrew
+            Case cLanguage.Hebrew
                 Return HebMonthNameHeb(Hyear, Hmonth)
-            Case ELanguage.french
+            Case cLanguage.French
                 Return HebMonthNameFrench(Hyear, Hmonth)
             Case Else
                 Return HebMonthNameEng(Hyear, Hmonth)

@@ -778,8 +778,8 @@ Public Module ModLimudim
 
         'Caculate days since sunday
         W2 = JdToDay(JD, TP.nTimeZone + TP.nSummer)
-        dafyomi = DafYomi(JD + 1 - W2, TP, True)
-        dafyomiweek = DafYomi(JD + 7 - W2, TP, True)
+        dafyomi = ModLimudim.DafYomi(JD + 1 - W2, TP, True)
+        dafyomiweek = ModLimudim.DafYomi(JD + 7 - W2, TP, True)
         If dafyomi.Str = dafyomiweek.Str Then
             Return dafyomi.Str & " " & Gim(dafyomi.Num, True) & " - " & Gim(dafyomiweek.Num, True)
         Else

@@ -1,5 +1,6 @@
 Public Class cContent
     Private P As String = "٠١٢٣٤٥٦٧٨٩"
+    Public דוד_סופר As Boolean
 
     Public Event ProgressStage(ByVal value As Integer, ByVal Max As Integer, ByVal Visible As Boolean)
 
@@ -980,7 +981,7 @@ Public Class cContent
                             gs = .Item("Text").ToString
                         End If
                         If gs <> "" Then gs &= " "
-                        DataColumnCaption(j) = gs & ReturnedZman
+                        DataColumnCaption.SetValue(gs & ReturnedZman, j)
                     End If
                 End With
             Next
@@ -1350,7 +1351,7 @@ Public Class cContent
                                            ByVal dtLocations As DataTable, ByVal Password As Long) As DataTable
         ' Returns Nothing without the matching key. One row per civil day of NJD's month.
         Dim sSummerTime As String = "", nt As String, hm As Short, Sd As String, DT As DataTable, Hyear As Int16, Hmonth As Int16, Hday As Int16, Hhr As Single,
-            JD As Double, Days As Int16, aa As String, tavt As String = "", cd As CivilDate, i As Int16
+            JD As Double, Days As Int16, aa As String, tavt As String = "", cd As Civil_Date, i As Int16
         If Password <> 2 ^ 52 Then Exit Function
         hm = 0
         NJDTLD(NJD, TP.nTimeZone, TP.nSummer, Hyear, Hmonth, Hday, Hhr)

@@ -152,7 +152,7 @@ Public Class cHebrewDate
             Dim nSet As Double
             Dim iConsiderLocationAlt As Single
             iConsiderLocationAlt = zConsiderLocationAlt(TP.iHeight, ConsiderLocationAlt)
-            nSet = Set_Rise_JD(JD, TP, C_Planet.Sun, iConsiderLocationAlt, "Setting")
+            nSet = Set_Rise_JD(JD, TP, Star_Sun, iConsiderLocationAlt, "Setting")
 
             Return JdToZman(nSet, TP, "Time/" & TimeOption)
         End Get
@@ -166,7 +166,7 @@ Public Class cHebrewDate
             Dim nSet As Double
             Dim iConsiderLocationAlt As Single
             iConsiderLocationAlt = zConsiderLocationAlt(TP.iHeight, ConsiderLocationAlt)
-            nSet = Set_Rise_JD(JD, TP, C_Planet.Sun, iConsiderLocationAlt)
+            nSet = Set_Rise_JD(JD, TP, Star_Sun, iConsiderLocationAlt, "Rising")
 
             Return JdToZman(nSet, TP, "Time/" & TimeOption)
         End Get
@@ -177,7 +177,7 @@ Public Class cHebrewDate
             If Password_Is_True = False Then Return ""
 
             Dim JD As Double = Me.JD(TP.nTimeZone + TP.nSummer)
-            Dim nMidday As Double = Transit_JD(JD, TP, C_Planet.Sun)
+            Dim nMidday As Double = Transit_JD(JD, TP, Star_Sun)
 
             Return JdToZman(nMidday, TP, "Time/" & TimeOption)
         End Get

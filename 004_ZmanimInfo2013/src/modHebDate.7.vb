@@ -679,3 +679,12 @@ Partial Public Module ModHebDate
     End Function
 
 End Module
+
+' Values from the callers: JdToDay gives 1 = Sunday to 7 = Saturday.
+Public Enum eDay As Short
+    Rishon = 1 : Sheni = 2 : Shlishi = 3 : Revii = 4 : Chamishi = 5 : Shishi = 6 : Shabbos = 7
+End Enum
+
+Public Enum eData_Lang As Byte
+    eEnglish = 0 : eSpecial = 8 : eMincha = 9
+End Enum
