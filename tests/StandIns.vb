@@ -22,7 +22,11 @@ Public Module StandIns
         Dim psi As New ProcessStartInfo("mono", """" & exe & """ " & args) With {.UseShellExecute = False}
         Dim p = Process.Start(psi)
         SyncLock Started
-            If Started.Count = 0 Then AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf StopAll
+            If Started.Count = 0 Then
+                AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf StopAll
+                ' The runner's test domain is unloaded before the process exits (ProcessExit alone left them running).
+                AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf StopAll
+            End If
             Started.Add(p)
         End SyncLock
         Dim until = DateTime.Now.AddSeconds(20)
