@@ -126,6 +126,8 @@ Public Class cAdam
         ' The output count is fixed by the Adam6060 type. Every output array is sized from it, as
         ' is prChannelsCount.
         m_iDoTotal = DigitalOutput.GetChannelTotal(m_Adam6000Type)
+        ' The ADAM-6060 has as many digital inputs as relay outputs; prInputArr reads that many.
+        m_iDiTotal = m_iDoTotal
     End Sub
 
     Public Property prInterfaceLanguage() As Byte '' 0 = English , 1 = Hebrew
