@@ -1217,7 +1217,7 @@ Adv:
                 ' without a byte-order mark.
                 fs = New FileStream(FileName, FileMode.Create, FileAccess.Write)
                 Dim Str1 As New StreamWriter(fs)
-                Str1.WriteLine(Str)
+                Str1.Write(Str & vbCrLf)
                 Str1.Close()
                 fs.Close()
                 Str1 = Nothing

@@ -224,7 +224,7 @@ Public Class Range
 
     Friend Sub New(sheet As Worksheet, row As Integer, column As Integer, rowCount As Integer, columnCount As Integer, Optional count As Integer = 0)
         Me.Sheet = sheet : Me.Row = row : Me.Column = column : Me.RowCount = rowCount : Me.ColumnCount = columnCount
-        CountValue = If(count > 0, count, rowCount * columnCount)
+        CountValue = count
     End Sub
 
     ''' <summary>The cell at RowIndex, ColumnIndex counted from this range's top left; setting it sets the cell's value.</summary>
@@ -258,7 +258,7 @@ Public Class Range
 
     Public ReadOnly Property Count As Integer
         Get
-            Return CountValue
+            Return If(CountValue > 0, CountValue, RowCount * ColumnCount)
         End Get
     End Property
 
