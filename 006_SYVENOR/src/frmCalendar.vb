@@ -651,6 +651,7 @@ Public Class frmCalendar
                 End With
             Next
         Next
+        SaveCalendarFile(MainPath & FileName_Calendar(Index), dtCalendar(Index))
 
         UpdateLastDate()
     End Sub

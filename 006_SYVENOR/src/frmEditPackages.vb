@@ -56,12 +56,12 @@ Public Class frmEditPackages
 
             End With
             Select Case InterfaceLanguage
-                Case ENLanguage.Hebrew
+                Case cLanguage.Hebrew
                     With dg
                         .Columns("Name").HeaderText = "שם" & vbCrLf & "החבילה"
                         .Columns("ID").HeaderText = "מזהה" & vbCrLf & "החבילה"
                     End With
-                Case ENLanguage.English
+                Case cLanguage.English
                     With dg
                         .Columns("Name").HeaderText = "Packge" & vbCrLf & "Name"
                         .Columns("ID").HeaderText = "Packge" & vbCrLf & "ID"
@@ -99,9 +99,9 @@ Public Class frmEditPackages
         Set(ByVal value As Byte)
             myInterfaceLanguage = value
             Select Case myInterfaceLanguage
-                Case ENLanguage.Hebrew
+                Case cLanguage.Hebrew
                     tsbEdit.Text = "ערוך"
-                Case ENLanguage.English
+                Case cLanguage.English
                     tsbEdit.Text = "Edit"
             End Select
             With dg
@@ -109,10 +109,10 @@ Public Class frmEditPackages
                 ' lookup fails.
                 Try
                     Select Case myInterfaceLanguage
-                        Case ENLanguage.Hebrew
+                        Case cLanguage.Hebrew
                             .Columns("Name").HeaderText = "שם החבילה"
                             .Columns("Desc").HeaderText = "המימסרים השייכים"
-                        Case ENLanguage.English
+                        Case cLanguage.English
                             .Columns("Name").HeaderText = "Packge Name"
                             .Columns("Desc").HeaderText = "Related relays"
                     End Select
@@ -121,9 +121,9 @@ Public Class frmEditPackages
                 End Try
             End With
             Select Case myInterfaceLanguage
-                Case ENLanguage.Hebrew
+                Case cLanguage.Hebrew
                     Me.RightToLeft = Windows.Forms.RightToLeft.Yes
-                Case ENLanguage.English
+                Case cLanguage.English
                     Me.RightToLeft = Windows.Forms.RightToLeft.No
             End Select
             SetRowsColors()
@@ -208,10 +208,10 @@ Public Class frmEditPackages
     Private Sub tsbDelete_Click(sender As Object, e As EventArgs) Handles tsbDelete.Click
         Dim a As Integer
         Dim ID As String = dg.Item("ID", prRowIndex).Value
-        If InterfaceLanguage <> ENLanguage.Hebrew Then
+        If InterfaceLanguage <> cLanguage.Hebrew Then
             a = MsgBox("The selected package will be deleted & all package-events!", vbYesNo, dg.Item("Name", prRowIndex).Value)
         Else
-            a = MsgBox("החבילה הנבחרת תמחק וכל האירועים השייכים אליה ימחקו!", vbRtlReading + vbYesNo + vbMsgBoxRight, dg.Item("Name", prRowIndex).Value)
+            a = MsgBox("החבילה הנבחרת תמחק וכל האירועים השייכים אליה ימחקו!", vbMsgBoxRtlReading + vbYesNo + vbMsgBoxRight, dg.Item("Name", prRowIndex).Value)
         End If
         If a <> vbYes Then Exit Sub
         Try

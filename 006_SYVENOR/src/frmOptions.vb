@@ -176,7 +176,7 @@ Public Class frmOptions
             chkUsbDevices.Checked = .Chk_USB_Devices
             chkTCPDevices.Checked = .Chk_TCP_Devices
             chkRelays_Linkage.Checked = .Relays_Linkage
-            cmbRelaybraroTixlerCount.SelectedIndex = .RelaybraroTixlerCount - 1
+            cmbRelaybraroTixlerCount.SelectedIndex = .RelaysControllerCount - 1
             cmbDigitalInputCount.Text = .DigitalInputCount
             chkShowSimulationButton.Checked = .ShowSimulation
             chkSendMails.Checked = .SendMails
@@ -410,10 +410,10 @@ Public Class frmOptions
         If Me.cmbDigitalInputCount.Focused = False Then Exit Sub
         With pSettings
             .DigitalInputCount = Val(Me.cmbDigitalInputCount.Text)
-            ReDim cDryContact1(.RelaybraroTixlerCount - 1, .DigitalInputCount - 1)
+            ReDim cDryContact1(.RelaysControllerCount - 1, .DigitalInputCount - 1)
             Dim i As Int16
             Dim j As Int16
-            For i = 0 To CType(.RelaybraroTixlerCount - 1, Int16)
+            For i = 0 To CType(.RelaysControllerCount - 1, Int16)
                 For j = 0 To CType(cDryContact1.GetUpperBound(1), Int16)
                     If cDryContact1(i, j) Is Nothing Then
                         cDryContact1(i, j) = New cDryContact
@@ -427,8 +427,8 @@ Public Class frmOptions
     End Sub
     Private Sub cmbRelaybraroTixlerCount_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbRelaybraroTixlerCount.SelectedIndexChanged
         If Me.cmbRelaybraroTixlerCount.Focused = True Then
-            pSettings.RelaybraroTixlerCount = cmbRelaybraroTixlerCount.SelectedIndex + 1
-            SetRowsCount(pSettings.RelaybraroTixlerCount)
+            pSettings.RelaysControllerCount = cmbRelaybraroTixlerCount.SelectedIndex + 1
+            SetRowsCount(pSettings.RelaysControllerCount)
 
         End If
     End Sub

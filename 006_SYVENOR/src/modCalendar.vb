@@ -23,4 +23,15 @@ Module modCalendar
         SaveSimpleDataTable(FileName, DT)
     End Sub
 
+    ''' <summary>
+    ''' Reads what SaveCalendarFile writes into slot Index; without a file the slot gets an empty
+    ''' table. The view is sorted on JD, as its Find callers need.
+    ''' </summary>
+    Public Sub OpenCalendarFile(ByVal FileName As String, ByVal Index As Short)
+        OpenSimpleDataTable(FileName, dtCalendar(Index))
+        If dtCalendar(Index) Is Nothing Then dtCalendar(Index) = CreateNewTable("Calendar" & Index.ToString)
+        dvCalendar(Index) = New DataView(dtCalendar(Index))
+        dvCalendar(Index).Sort = Cal_JD
+    End Sub
+
 End Module

@@ -41,6 +41,39 @@ Module modDryContact
         SaveSimpleDataTable_Old(FileName, DtDryContact)
     End Sub
 
+    ''' <summary>
+    ''' Reads what SaveDryContactFile writes and fills cDryContact1 (RcCount by Count) from it. A
+    ''' contact without a row gets a new row with the defaults of NewDataRowDryContact.
+    ''' </summary>
+    Public Sub OpenDryContactFile(ByVal FileName As String, ByVal Count As Short, ByVal RcCount As Short)
+        Dim i As Short, j As Short, DR As DataRow
+        DtDryContact = Nothing
+        OpenSimpleDataTable_Old(FileName, DtDryContact)
+        If DtDryContact Is Nothing Then DtDryContact = CreateNewTableDryContact()
+        ReDim cDryContact1(RcCount - 1, Count - 1)
+        For i = 0 To RcCount - 1
+            For j = 0 To Count - 1
+                Dim Found() As DataRow = DtDryContact.Select(Dry_Contact_RcIndex & " = '" & i.ToString & "' And " & Dry_Contact_ID & " = '" & Format(j + 1, "00") & "'")
+                If Found.Length > 0 Then
+                    DR = Found(0)
+                Else
+                    DR = NewDataRowDryContact(j)
+                    DR(Dry_Contact_ID) = Format(j + 1, "00")
+                    DR(Dry_Contact_RcIndex) = i.ToString
+                    DtDryContact.Rows.Add(DR)
+                End If
+                cDryContact1(i, j) = New cDryContact
+                cDryContact1(i, j).prMode = DR(Dry_Contact_Mode).ToString
+                cDryContact1(i, j).prResponseTime_On_Sec = Val(DR(Dry_Contact_Response_Time_On_sec).ToString)
+                cDryContact1(i, j).prResponseTime_Off_Sec = Val(DR(Dry_Contact_Response_Time_Off_Sec).ToString)
+                cDryContact1(i, j).prName = DR(Dry_Contact_Name).ToString
+            Next
+        Next
+        DvDryContact = New DataView(DtDryContact)
+        ' The editor's grid rows follow the contact index, so the view keeps the ID order.
+        DvDryContact.Sort = Dry_Contact_ID
+    End Sub
+
     Friend Function CreateNewTableDryContact() As DataTable
         CreateNewTableDryContact = New DataTable
         With CreateNewTableDryContact

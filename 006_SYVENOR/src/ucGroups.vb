@@ -333,7 +333,7 @@ Public Class ucGroups
 
         Dim GroupName As String = ""
 
-        Dim NewDr = NewDataRowEvent(GroupName, prClassIndex)
+        Dim NewDr = modGroups.NewDataRowEvent(GroupName, prClassIndex)
 
         ' The counter goes up before the dialog opens, so a cancelled add still uses up an ID.
         Larger_ID(prClassIndex) += 1

@@ -56,11 +56,11 @@ Public Class ucRelayProperties
             InterfaceLanguage = value
             lblTimeLeft_A_Duration_A_Package.RightToLeft = RightToLeft.No
             Select Case InterfaceLanguage
-                Case LanguageEnum.Hebrew
+                Case cLanguage.Hebrew
                     ToolTip1.SetToolTip(pnlOn, "פועל תמיד")
                     ToolTip1.SetToolTip(pnlOff, "מנותק תמיד")
                     ToolTip1.SetToolTip(pnlSch, "לפי תזמון")
-                Case LanguageEnum.English
+                Case cLanguage.English
                     ToolTip1.SetToolTip(pnlOn, "Always ON")
                     ToolTip1.SetToolTip(pnlOff, "Always Off")
                     ToolTip1.SetToolTip(pnlSch, "Scheduler")
