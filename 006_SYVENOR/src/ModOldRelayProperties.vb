@@ -8,6 +8,20 @@ Module ModOldRelayProperties
     Public Sub SaveRelayProperties(ByVal FileName As String, ByVal DT As DataTable)
         SaveSimpleDataTable_Old(FileName, DT)
     End Sub
+    ''' <summary>
+    ''' Reads what SaveRelayProperties writes; without a file, 32 relays with the default states and
+    ''' names.
+    ''' </summary>
+    Public Sub OpenRelayPropertiesFile(ByVal FileName As String)
+        DtRelayPropertiesOld = Nothing
+        OpenSimpleDataTable_Old(FileName, DtRelayPropertiesOld)
+        If DtRelayPropertiesOld Is Nothing Then
+            DtRelayPropertiesOld = CreateNewTable()
+            For i As Int16 = 0 To 31
+                DtRelayPropertiesOld.Rows.Add(NewDataRowRelayProperties(DtRelayPropertiesOld, i))
+            Next
+        End If
+    End Sub
     Private Function CreateNewTable() As DataTable
         Dim DT As New DataTable
         With DT

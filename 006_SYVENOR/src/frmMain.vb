@@ -196,6 +196,132 @@ Public Class frmMain
         SaveSimpleDataTable(MainPath & pSettings.LocationFileName, DtLocations)
     End Sub
 
+    ''' <summary>
+    ''' Start-up: the settings and every table from beside the exe (a missing file gives its
+    ''' module's new table), then ucMain's children, the place, the language, the editing rights and
+    ''' the real-time state. The licence status is asked for after CheckLicenceDelay seconds.
+    ''' </summary>
+    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles Me.Load
+        MainPath = My.Application.Info.DirectoryPath & "\"
+        pSettings = New cSettings
+        pSettings.LoadSettingFromFile(MainPath & "Setting.txt")
+        FileName_Groups = {"GeneralData\Groups0.dat", "GeneralData\Groups1.dat"}
+        FileName_Calendar = {"GeneralData\Calendar0.dat", "GeneralData\Calendar1.dat"}
+        cWsGarlevik1 = New cWsGarlevik.cWsGarlevik
+
+        OpenSimpleDataTable(MainPath & pSettings.LocationFileName, DtLocations)
+
+        OpenSimpleDataTable_Old(MainPath & FileName_RelayControllers, DtRelayControllers)
+        If DtRelayControllers Is Nothing Then DtRelayControllers = modRelayControllers.CreateNewTable()
+        SetRowsCount(pSettings.RelaysControllerCount)
+
+        OpenSimpleDataTable_Old(MainPath & FileName_RelaysPropertiesNew, DtRelaysProperties)
+        If DtRelaysProperties Is Nothing Then
+            OpenRelayPropertiesFile(MainPath & FileName_RelaysProperties)
+            ConvertFromOldFile(DtRelayPropertiesOld, MainPath & FileName_RelaysPropertiesNew)
+        End If
+        DvRelaysProperties = DtRelaysProperties.DefaultView
+        DvRelaysProperties.Sort = RP_Control_Index & ", " & RP_Relay_Index & " ASC"
+
+        OpenPackges()
+
+        For i As Short = 0 To 1
+            OpenSimpleDataTable(MainPath & FileName_Groups(i), DtGroups(i))
+            If DtGroups(i) Is Nothing Then
+                DtGroups(i) = modGroups.CreateNewTable("Groups" & i.ToString)
+                Dim DefaultGroup As DataRow = modGroups.NewDataRowEvent(Default_Period, i)
+                DefaultGroup(gr_ID) = Id_Format(0)
+                DefaultGroup(gr_ID_Short) = "0"
+                DtGroups(i).Rows.Add(DefaultGroup)
+            End If
+            Larger_ID(i) = Find_Larger_ID(Larger_ID(i), i)
+            OpenCalendarFile(MainPath & FileName_Calendar(i), i)
+        Next
+
+        ' RulesFile.txt is written in both formats: the newer one starts with its table name.
+        If OpenUnicodeTextFile(MainPath & FileName_Rules).StartsWith("<Table Name:>") Then
+            OpenSimpleDataTable(MainPath & FileName_Rules, DtRules)
+        Else
+            OpenSimpleDataTable_Old(MainPath & FileName_Rules, DtRules)
+        End If
+        If DtRules Is Nothing Then DtRules = modRules.CreateNewTable("Rules")
+        DvRules = New DataView(DtRules)
+        DvDisplayRules = New DataView(DtRules)
+
+        OpenDryContactFile(MainPath & FileName_DryContact, pSettings.DigitalInputCount, pSettings.RelaysControllerCount)
+
+        ucMain1.StartUp()
+        Me.prLocation = FindLocation(pSettings.PlaceName, pSettings.Region)
+        Me.ConInterfaceLanguage = pSettings.InterfaceLanguage
+        ucMain1.prCalendarType = pSettings.sel_Calendar_Type
+        ucMain1.prShowSecondClass = pSettings.ShowSecondClass
+        Me.prIsJewish = pSettings.Is_Jewish
+        Me.prEditingRights = Read_EditingRights()
+        tsbSimulation.Visible = pSettings.ShowSimulation
+        For i As Short = 0 To DvRelayControllers.Count - 1
+            tscmbRelayController.Items.Add(DvRelayControllers(i)(rc_Institution).ToString)
+        Next
+        Me.prRcIndex = 0
+        ucMain1.prAutoControl = pSettings.AutoControl
+        ucMain1.prClassIndex = 0
+        Me.prState = 2
+        ucMain1.prDate = Now
+
+        tmrCheckLicence.Interval = Math.Max(1, pSettings.CheckLicenceDelay) * 1000
+        tmrCheckLicence.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' The place of the settings, by its Hebrew name and region, from the places table; the first
+    ''' place when it isn't there.
+    ''' </summary>
+    Private Function FindLocation(PlaceName As String, Region As String) As PlaceProperties
+        Dim Place As New PlaceProperties
+        If DtLocations Is Nothing OrElse DtLocations.Rows.Count = 0 Then Return PlaceDataByNumber(0)
+        Dim Found() As DataRow = DtLocations.Select("Hebrew = '" & PlaceName.Replace("'", "''") & "' And Region = '" & Region.Replace("'", "''") & "'")
+        Dim Row As DataRow = DtLocations.Rows(0)
+        If Found.Length > 0 Then Row = Found(0)
+        Place.EngName = Row("English").ToString
+        Place.HebName = Row("Hebrew").ToString
+        Place.Candle_Light_Time = CInt(Val(Row("Candle_Light_Time").ToString))
+        Place.iHeight = CInt(Val(Row("PlaceHeight").ToString))
+        Place.ConsiderHeightOnSunset = Row("Consider_Height_On_Sunset").ToString.ToLower = "true"
+        Place.nLatitude = CSng(Val(Row("Latitude").ToString))
+        Place.nLongitude = CSng(Val(Row("Longitude").ToString))
+        Place.nTimeZone = CSng(Val(Row("TimeZone").ToString))
+        Place.sRegion = Row("Region").ToString
+        Return Place
+    End Function
+
+    ''' <summary>
+    ''' Closing saves every table and the settings, and releases the controllers.
+    ''' </summary>
+    Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If pSettings Is Nothing Then Exit Sub
+        SaveRelayControllers(MainPath & FileName_RelayControllers, DtRelayControllers)
+        SaveRelaysPropertiesNew(MainPath & FileName_RelaysPropertiesNew, DtRelaysProperties)
+        SavePackges()
+        For i As Short = 0 To 1
+            SaveGroupsFile(MainPath & FileName_Groups(i), DtGroups(i))
+            SaveCalendarFile(MainPath & FileName_Calendar(i), dtCalendar(i))
+        Next
+        SaveRulesTable(MainPath & FileName_Rules, DtRules)
+        SaveDryContactFile(MainPath & FileName_DryContact, pSettings.DigitalInputCount, pSettings.RelaysControllerCount)
+        pSettings.SaveSettings(MainPath & "Setting.txt")
+        myFilesChanged = False
+
+        Select Case ucMain1.prControlKind
+            Case "ADAM"
+                For Each Adam As clsAdamControler.cAdam In ucMain1.cAdam1
+                    If Adam IsNot Nothing Then Adam.AdamOff()
+                Next
+            Case "SerialPort"
+                For Each IA As Proj_Get_IA_Data.cGet_IA_Data In ucMain1.cIA1
+                    If IA IsNot Nothing Then IA.Dispose()
+                Next
+        End Select
+    End Sub
+
     Private Sub ClientStatus1_Client_Status(Status As String) Handles ClientStatus1.Client_Status
         ucMain1.StatusChecked = True
         ucMain1.prClientStatus = Status

@@ -20,6 +20,19 @@ Module modPackages
 
     End Sub
 
+    ''' <summary>
+    ''' Reads what SavePackges writes (an empty table without a file), with a filtered view for the
+    ''' editor, a view of all packages for the lookups, and each package's relays.
+    ''' </summary>
+    Public Sub OpenPackges()
+        DtPackages = Nothing
+        OpenSimpleDataTable_Old(MainPath & "GeneralData\Packges.dat", DtPackages)
+        If DtPackages Is Nothing Then DtPackages = CreateNewTable()
+        DvPackages = New DataView(DtPackages)
+        DvAllPackges = New DataView(DtPackages)
+        SetDescColumn()
+    End Sub
+
     Friend Sub SetDescColumn()
         Dim DVR As New DataView(DtRelaysProperties)
         Dim Filter As String = ""
@@ -132,6 +145,7 @@ Module modPackages
             .Columns.Add(Pg_Color, GetType(String))
             .Columns.Add(Pg_Rc, GetType(String))
             .Columns.Add(Pg_Desc, GetType(String))
+            .Columns.Add(Pg_RelaysList, GetType(String))
             .TableName = ""
         End With
         Return DT

@@ -1424,6 +1424,67 @@ Partial Public Class ucMain
 
     End Sub
 
+    ''' <summary>
+    ''' Creates the child controls once the tables are loaded (frmMain's Load calls it), wires their
+    ''' events to the *_Sub handlers, places them in the designer's panels and prepares the
+    ''' controllers of the configured kind.
+    ''' </summary>
+    Friend Sub StartUp()
+        ucRules1 = New ucRules
+        ucRules1.Dock = DockStyle.Fill
+        tpGroups_a_Events.Controls.Add(ucRules1)
+
+        ReDim ucGroups(1)
+        ReDim frmCal1(1)
+        For i As Short = 0 To 1
+            ucGroups(i) = New ucGroups
+            ucGroups(i).prClassIndex = i
+            ucGroups(i).Dock = DockStyle.Fill
+            AddHandler ucGroups(i).dtGroups_Changed, AddressOf Groups_Changed_Sub
+            AddHandler ucGroups(i).SelGroupName_Changed, AddressOf Sel_Group_Name_Changed_Sub
+            frmCal1(i) = New frmCalendar
+        Next
+        scGroups.Panel1.Controls.Add(ucGroups(0))
+        scGroups.Panel2.Controls.Add(ucGroups(1))
+        ucGroups(0).BringToFront()
+        ucGroups(1).BringToFront()
+
+        ReDim ucRelays1(31)
+        For i As Short = 0 To 31
+            ucRelays1(i) = New ucRelayProperties
+            ucRelays1(i).Tag = i.ToString
+            AddHandler ucRelays1(i).RelayState_Changed, AddressOf ucRelayState_Changed_Sub
+            AddHandler ucRelays1(i).DefaultState_Changed, AddressOf ucDefaultState_Changed_Sub
+            AddHandler ucRelays1(i).Always_Changed, AddressOf ucRelays_Always_Changed_Sub
+            AddHandler ucRelays1(i).RelayName_Changed, AddressOf ucRelayName_Changed_Sub
+            AddHandler ucRelays1(i).IconIndex_Changed, AddressOf ucRelayIcon_Index_Changed_Sub
+            AddHandler ucRelays1(i).PackageID_Changed, AddressOf ucPackageID_Changed_Sub
+            AddHandler ucRelays1(i).Has_Package_Changed, AddressOf ucHas_Package_Changed_Sub
+            AddHandler ucRelays1(i).Duration_Changed, AddressOf ucRelays_Duration_Changed_Sub
+            AddHandler ucRelays1(i).TimePast_Changed, AddressOf ucRelays_TimePast_Changed_Sub
+            AddHandler ucRelays1(i).Select_Relay_Changed, AddressOf Select_Relay_Changed_Sub
+            pnlRelayesStatus.Controls.Add(ucRelays1(i))
+        Next
+
+        ucMonthlyCal1 = New ucMonthlyCal_A
+        ucMonthlyCal1.Dock = DockStyle.Fill
+        pnlCalendar.Controls.Add(ucMonthlyCal1)
+        ucMonthlyCal1.BringToFront()
+        AddHandler ucMonthlyCal1.CivilDate_Changed, AddressOf CivilDate_Changed_Sub
+        AddHandler ucMonthlyCal1.CalendarType_Changed, AddressOf CalendarType_Changed_Sub
+
+        For i As Short = 0 To 1
+            ucGroups(i).RefreshBinding()
+        Next
+        AfterLoad = True
+        ucMonthlyCal1.AfterLoad = True
+        setUcRelays_Size_Location(pSettings.RelaysCount)
+
+        SetRcArrays(prControlKind, prRelaysControllerCount)
+        SetDataForAllRc()
+        UcHtmlShower1.Visible = Not (prControlKind = "Nothing")
+    End Sub
+
 
     Private Sub rbnManuel_CheckedChanged(sender As Object, e As EventArgs) Handles rbnManuel.CheckedChanged
         Me.prAutoControl = Not rbnManuel.Checked
