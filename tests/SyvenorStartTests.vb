@@ -1,0 +1,97 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>006 SYVENOR as the program starts it: frmMain's default instance (the form the program's
+''' code reaches as frmMain) shown in this process over fresh starter data beside SYVENOR.exe, and
+''' closed as the user closes it.</summary>
+Public Class SyvenorStartTests
+    Private Shared ReadOnly ExeDir As String = Path.GetDirectoryName(GetType(SYVENOR.frmMain).Assembly.Location)
+
+    ''' <summary>A member of the program's objects by name, public or not.</summary>
+    Private Shared Function M(o As Object, name As String) As Object
+        Const F = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim p = o.GetType().GetProperty(name, F)
+        Return If(p IsNot Nothing, p.GetValue(o), o.GetType().GetField(name, F).GetValue(o))
+    End Function
+
+    Private Shared Sub Pump(seconds As Double)
+        Dim t = Date.Now.AddSeconds(seconds)
+        Do While Date.Now < t
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>Opens the main form; fresh = the starter data of 006 copied over the data beside the exe.</summary>
+    Private Shared Function Open(fresh As Boolean) As SYVENOR.frmMain
+        If fresh Then
+            Dim src = Path.Combine(ExeDir, "..", "..", "006_SYVENOR", "src")
+            For Each f In Directory.GetFiles(Path.Combine(src, "GeneralData"))
+                File.Copy(f, Path.Combine(ExeDir, "GeneralData", Path.GetFileName(f)), True)
+            Next
+            File.Copy(Path.Combine(src, "World.plc"), Path.Combine(ExeDir, "World.plc"), True)
+            File.Delete(Path.Combine(ExeDir, "Setting.txt"))
+        End If
+        Dim forms = GetType(SYVENOR.frmMain).Assembly.GetType("SYVENOR.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim frm As SYVENOR.frmMain = forms.GetType().GetProperty("frmMain").GetValue(forms)
+        frm.Show()
+        Pump(1)
+        Return frm
+    End Function
+
+    ''' <summary>The events grid is on the second tab, loaded when the user opens it.</summary>
+    Private Shared Sub ShowEvents(uc As SYVENOR.ucMain)
+        CType(M(uc, "tc1"), TabControl).SelectedIndex = 1
+        Pump(0.5)
+    End Sub
+
+    <Fact>
+    Public Sub MainForm_LoadsTheStarterData_AndShowsTilesEventsGroupsAndCalendar()
+        Dim frm = Open(True)
+        Dim uc As SYVENOR.ucMain = M(frm, "ucMain1")
+        Dim tiles As SYVENOR.ucRelayProperties() = M(uc, "ucRelays1")
+        Assert.Equal({"Rel-0", "Rel-15"}, {tiles(0).prName, tiles(15).prName})
+        Assert.Equal(16, tiles.Count(Function(t) t.Visible))
+        ShowEvents(uc)
+        Dim rules As DataView = CType(M(uc.ucRules1, "dgRules"), DataGridView).DataSource
+        Assert.True(rules.Table.Columns.Contains("EventText"))
+        Assert.Equal("Default", CType(M(uc.ucGroups(0), "dgGroups"), DataGridView).Rows(0).Cells("Name").Value)
+        Assert.Equal(Date.Now.Month, uc.ucMonthlyCal1.conCivilDate.Month)
+        Assert.Equal("Jerusalem", frm.prLocation.EngName)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ChangesThroughUcMain_AreSavedOnClose_AndThereAfterANewLoad()
+        Dim frm = Open(True)
+        Dim uc As SYVENOR.ucMain = M(frm, "ucMain1")
+        uc.ucRelayName_Changed_Sub("Pump", "3")
+        frm.prState = 0
+        ShowEvents(uc)
+        ' The editor of the new event opens modal: OK it as the user does.
+        Dim ok As New Timer With {.Interval = 300, .Enabled = True}
+        AddHandler ok.Tick, Sub() Application.OpenForms.OfType(Of SYVENOR.frmEditRule)().ToList().ForEach(Sub(f) CType(M(f, "btnOK"), Button).PerformClick())
+        CType(M(uc.ucRules1, "tsbAddEvent"), ToolStripButton).PerformClick()
+        ok.Dispose()
+        frm.Close()
+
+        frm = Open(False)
+        uc = M(frm, "ucMain1")
+        Assert.Equal("Pump", CType(M(uc, "ucRelays1"), SYVENOR.ucRelayProperties())(3).prName)
+        ShowEvents(uc)
+        Assert.Equal(1, CType(M(uc.ucRules1, "dgRules"), DataGridView).DataSource.Table.Rows.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LicenceStatusCheck_EndsRefused_AndTurnsTheStatusRed()
+        Dim frm = Open(True)
+        Dim uc As SYVENOR.ucMain = M(frm, "ucMain1")
+        Pump(2)
+        Assert.Equal("Status_Off", uc.prClientStatus)
+        Assert.Equal(Drawing.Color.Red, CType(M(uc, "lblStatus"), Label).BackColor)
+        frm.Close()
+    End Sub
+End Class
