@@ -73,12 +73,14 @@ Public Class frmEditPackages
         End Try
         Me.Refresh()
     End Sub
-    Private myRowIndex As Short
+    Private myRowIndex As Short = -1
     Public Property prRowIndex() As Short
         Get
             Return myRowIndex
         End Get
         Set(value As Short)
+            ' Setting CurrentCell below raises SelectionChanged, which sets the same index again.
+            If myRowIndex = value Then Exit Property
             myRowIndex = value
             If myRowIndex < 0 Then
                 dg.CurrentCell = Nothing

@@ -29,6 +29,8 @@ Module modPackages
         OpenSimpleDataTable_Old(MainPath & "GeneralData\Packges.dat", DtPackages)
         If DtPackages Is Nothing Then DtPackages = CreateNewTable()
         DvPackages = New DataView(DtPackages)
+        ' The relay editor finds a package in this view by its ID.
+        DvPackages.Sort = Pg_ID
         DvAllPackges = New DataView(DtPackages)
         SetDescColumn()
     End Sub
