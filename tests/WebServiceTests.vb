@@ -1,4 +1,7 @@
 Imports System.IO
+Imports System.Net
+Imports System.Reflection
+Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>The web services through the project's clients, against the stand-in stubs/WebServer on
@@ -10,12 +13,14 @@ Public Class WebServiceTests
     Shared Sub New()
         StandIns.StartStub("WebServer", String.Format("""{0}"" ""{1}"" ""{2}"" {3}:{4}", Path.Combine(Root, "files"), Path.Combine(Root, "outbox"), Path.Combine(Root, "update"), User, Key), "127.0.0.1", 8731)
         SetUrl(GetType(cWsGarlevik.cWsGarlevik), "cWsGarlevik_ws_garlevik_www_WsGarlevik", "http://127.0.0.1:8731/wseitan.asmx")
+        SetUrl(GetType(SYVENOR.frmMain), "SYVENOR_Dordeza234_WS", "http://127.0.0.1:8731/webservice/ws.asmx")
+        SetUrl(GetType(SYVENOR.frmMain), "SYVENOR_Bravoza_WS", "http://127.0.0.1:8731/bravoza/ws.asmx")
     End Sub
 
     ''' <summary>Sets a URL setting of a part's My.Settings (Mono reads no Tests.dll.config for them).</summary>
     Friend Shared Sub SetUrl(ByVal partType As Type, ByVal name As String, ByVal url As String)
         Dim settings = partType.Assembly.GetType(partType.Namespace.Split("."c)(0) & ".My.MySettings").GetProperty("Default").GetValue(Nothing)
-        CType(settings, Configuration.ApplicationSettingsBase)(name) = url
+        CType(settings, Global.System.Configuration.ApplicationSettingsBase)(name) = url
     End Sub
 
     <Fact>
@@ -36,5 +41,141 @@ Public Class WebServiceTests
         Assert.Equal("Wrong user name or password", ws.uploadText("x.txt", "x", "nobody", Key))
         Assert.Equal({"Wrong user name or password"}, ws.GetNamesList(User, "wrong"))
         Assert.Equal("File not found: missing.txt", ws.ReadText("missing.txt", User, Key))
+    End Sub
+
+    ''' <summary>A member of the program's objects by name (controls are Friend), public or not; o may be
+    ''' a Type for a shared member.</summary>
+    Private Shared Function M(o As Object, name As String) As Object
+        Const F = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim t = If(TypeOf o Is Type, CType(o, Type), o.GetType())
+        Dim target = If(TypeOf o Is Type, Nothing, o)
+        Dim p = t.GetProperty(name, F)
+        Return If(p IsNot Nothing, p.GetValue(target), t.GetField(name, F).GetValue(target))
+    End Function
+
+    Private Shared Function ProgramType(name As String) As Type
+        Return GetType(SYVENOR.frmMain).Assembly.GetType("SYVENOR." & name)
+    End Function
+
+    ''' <summary>The program's main form (frmMain's default instance), shown.</summary>
+    Private Shared Function MainForm() As SYVENOR.frmMain
+        Dim frm As SYVENOR.frmMain = M(M(ProgramType("My.MyProject"), "Forms"), "frmMain")
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>Runs open, which shows a modal dialog; then, one a tick, each step on the dialog on top.
+    ''' Message boxes are answered OK; their texts are returned.</summary>
+    Private Shared Function Drive(open As Action, ParamArray steps() As Action(Of Form)) As List(Of String)
+        Dim texts As New List(Of String), queue As New Queue(Of Action(Of Form))(steps)
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               Dim top = Application.OpenForms.Cast(Of Form)().Last()
+                               If top.GetType().Name = "MessageBoxForm" Then
+                                   texts.Add(CStr(M(top, "msgbox_text")))
+                                   top.Close()
+                               ElseIf queue.Count > 0 Then
+                                   Dim s = queue.Dequeue()
+                                   top.BeginInvoke(Sub() s(top))
+                               End If
+                           End Sub
+        t.Start()
+        open()
+        t.Dispose()
+        Return texts
+    End Function
+
+    Private Shared Function Mails(op As String) As String()
+        Return Directory.GetFiles(Path.Combine(Root, "outbox"), "*_" & op & ".txt").OrderBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Options_ListsTheAppLogins_AndSendsTheFeedbackMail()
+        Dim ws As New cWsGarlevik.cWsGarlevik
+        ws.uploadText("Client7_RelaysProperties.txt", "x", User, Key)
+        Dim frm = MainForm()
+        Dim names As New List(Of String)
+        Dim texts = Drive(Sub() CType(M(frm, "tsbOptions"), ToolStripButton).PerformClick(),
+            Sub(f)
+                names.AddRange(CType(M(f, "cmbClientsListApp"), ComboBox).Items.Cast(Of String)())
+                CType(M(f, "rbnFeedback"), RadioButton).Checked = True
+                CType(M(f, "txtMailAddress"), TextBox).Text = "me@example.com"
+                CType(M(f, "txtFeedback"), TextBox).Text = "Works well"
+                CType(M(f, "btnSendFeedback"), Button).PerformClick()
+            End Sub,
+            Sub(f) CType(M(f, "BtnOK"), Button).PerformClick())
+        Assert.Contains("Client7", names)
+        Assert.Contains(texts.Single(), {"Feedback has been successfully submitted", "המשוב נשלח בהצלחה"})
+        Assert.Contains("FromMail: me@example.com", Mails("SendContactUsMail").Last())
+        Assert.Contains("Body: Works well", Mails("SendContactUsMail").Last())
+    End Sub
+
+    <Fact>
+    Public Sub OfferLicence_SendLaterKeepsTheData_SendMailsTheRequest()
+        Dim frm = MainForm()
+        Dim fill = Sub(f As Form)
+                       For Each x In {"txtCityName:Haifa", "txtClientName:Shul", "txtContactName:Dan", "txtPhoneNum:04-1234567", "txtMailAddress:dan@example.com", "txtComments:renew"}
+                           CType(M(CType(f, SYVENOR.frmOfferLicence).uc1, x.Split(":"c)(0)), TextBox).Text = x.Split(":"c)(1)
+                       Next
+                       CType(M(f, "btnCancel"), Button).PerformClick()
+                   End Sub
+        Dim click = Sub() CType(M(frm, "tsbOfferLicence"), ToolStripButton).PerformClick()
+        Dim before = Mails("SendLicenseRequestMail").Length
+        Drive(click, fill)
+        Assert.Equal(before, Mails("SendLicenseRequestMail").Length)
+        Dim city As String = Nothing
+        Dim texts = Drive(click, Sub(f)
+                                     city = CType(M(CType(f, SYVENOR.frmOfferLicence).uc1, "txtCityName"), TextBox).Text
+                                     CType(M(f, "btnSendFeedback"), Button).PerformClick()
+                                 End Sub)
+        Assert.Equal("Haifa", city)
+        Assert.Contains(texts.Single(), {"Request has been successfully submitted", "הבקשה נשלחה בהצלחה"})
+        Dim mail = Mails("SendLicenseRequestMail").Last()
+        Assert.Contains("ClientCode: " & frm.prProcessorDiskDriveId, mail)
+        Assert.Contains("City: Haifa", mail)
+        Assert.Contains("Subject: Smart_Control/renew", mail)
+    End Sub
+
+    <Fact>
+    Public Sub InfoMail_IsSavedButNotSent_WhileTheLicenceStatusIsRefused()
+        Dim frm = MainForm()
+        Dim uc As SYVENOR.ucMain = M(frm, "ucMain1")
+        Dim until = Now.AddSeconds(10)
+        Do Until uc.StatusChecked OrElse Now > until
+            Application.DoEvents()
+        Loop
+        CType(M(ProgramType("modPublic1"), "pSettings"), SYVENOR.cSettings).SendMails = True
+        Dim info = "Info " & Guid.NewGuid().ToString()
+        uc.prInfo = info
+        Assert.Equal("Status_Off", uc.prClientStatus)
+        Assert.Contains(info, File.ReadAllText(Path.Combine(Path.GetDirectoryName(ProgramType("frmMain").Assembly.Location), "GeneralData", "Info.txt")))
+        Assert.Empty(Mails("SendInfoMail"))
+    End Sub
+
+    <Fact>
+    Public Sub NewVersion_FromTheUpdateSitesDate_OrTheFallbackWhenNothingAnswers()
+        Dim dir = Path.Combine(Root, "update", "storage", "updateFiles")
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "Smart_Control.exe"), "new")
+        Dim served As New Date(2031, 2, 3, 4, 5, 6)
+        File.SetLastWriteTime(Path.Combine(dir, "Smart_Control.exe"), served)
+        Dim getVersionDate = ProgramType("modNewVersion").GetMethod("GetVersionDate", BindingFlags.Static Or BindingFlags.NonPublic)
+        Dim url = "http://www.vendor.example/storage/updateFiles/Smart_Control.exe"
+        Dim frm = MainForm()
+        Dim icon As NotifyIcon = M(frm, "NotifyIconNewVersion")
+        Dim saved = WebRequest.DefaultWebProxy
+        Try
+            WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:8731/") ' as SYVENOR.exe.config sets it
+            Assert.Equal(served, getVersionDate.Invoke(Nothing, {url}))
+            frm.CheckForNewVersion()
+            Assert.True(icon.Visible)
+            WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.9:8731/")
+            Assert.Equal(New Date(2000, 1, 1), getVersionDate.Invoke(Nothing, {url}))
+            frm.CheckForNewVersion()
+            Assert.False(icon.Visible)
+        Finally
+            WebRequest.DefaultWebProxy = saved
+        End Try
     End Sub
 End Class
