@@ -7,16 +7,16 @@ Imports Xunit
 ''' code reaches as frmMain) shown in this process over fresh starter data beside SYVENOR.exe, and
 ''' closed as the user closes it.</summary>
 Public Class SyvenorStartTests
-    Private Shared ReadOnly ExeDir As String = Path.GetDirectoryName(GetType(SYVENOR.frmMain).Assembly.Location)
+    Friend Shared ReadOnly ExeDir As String = Path.GetDirectoryName(GetType(SYVENOR.frmMain).Assembly.Location)
 
     ''' <summary>A member of the program's objects by name, public or not.</summary>
-    Private Shared Function M(o As Object, name As String) As Object
+    Friend Shared Function M(o As Object, name As String) As Object
         Const F = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
         Dim p = o.GetType().GetProperty(name, F)
         Return If(p IsNot Nothing, p.GetValue(o), o.GetType().GetField(name, F).GetValue(o))
     End Function
 
-    Private Shared Sub Pump(seconds As Double)
+    Friend Shared Sub Pump(seconds As Double)
         Dim t = Date.Now.AddSeconds(seconds)
         Do While Date.Now < t
             Application.DoEvents()
@@ -24,8 +24,9 @@ Public Class SyvenorStartTests
         Loop
     End Sub
 
-    ''' <summary>Opens the main form; fresh = the starter data of 006 copied over the data beside the exe.</summary>
-    Private Shared Function Open(fresh As Boolean) As SYVENOR.frmMain
+    ''' <summary>Opens the main form; fresh = the starter data of 006 copied over the data beside the exe
+    ''' (and then changed by prepare, when given).</summary>
+    Friend Shared Function Open(fresh As Boolean, Optional prepare As Action = Nothing) As SYVENOR.frmMain
         If fresh Then
             Dim src = Path.Combine(ExeDir, "..", "..", "006_SYVENOR", "src")
             For Each f In Directory.GetFiles(Path.Combine(src, "GeneralData"))
@@ -33,6 +34,7 @@ Public Class SyvenorStartTests
             Next
             File.Copy(Path.Combine(src, "World.plc"), Path.Combine(ExeDir, "World.plc"), True)
             File.Delete(Path.Combine(ExeDir, "Setting.txt"))
+            If prepare IsNot Nothing Then prepare()
         End If
         Dim forms = GetType(SYVENOR.frmMain).Assembly.GetType("SYVENOR.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
         Dim frm As SYVENOR.frmMain = forms.GetType().GetProperty("frmMain").GetValue(forms)

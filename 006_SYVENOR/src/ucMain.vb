@@ -957,8 +957,9 @@ Partial Public Class ucMain
 
 
                     For i As Short = 0 To c - 1
-                        ' Inputs past the length of prInputsArr keep their previous state.
-                        If i <= cIA1(RcIndex).prInputsArr.Length - 1 Then
+                        ' Inputs past the length of prInputsArr keep their previous state; inputs
+                        ' past the configured input count (cDryContact1) are not used.
+                        If i <= cIA1(RcIndex).prInputsArr.Length - 1 And i <= cDryContact1.GetUpperBound(1) Then
 
                             cDryContact1(RcIndex, i).prInputState = cIA1(RcIndex).prInputsArr(i)
 
