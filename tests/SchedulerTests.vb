@@ -34,11 +34,11 @@ Public Class SchedulerTests
 
     ''' <summary>The main form over the starter data, its one controller of the given kind pointing at
     ''' that kind's simulated board.</summary>
-    Private Shared Function Open(kind As String, Optional inputs As String = "") As frmMain
+    Private Shared Function Open(kind As String, Optional inputs As String = "", Optional ip As String = Nothing) As frmMain
         File.WriteAllText(Path.Combine(Dir, kind & ".in"), inputs)
         Prog("My.MySettings", "Default").ControlKind = kind
         Dim model = If(kind = "SerialPort", "3088", "3146")
-        Dim ip = If(kind = "ADAM", "127.0.0.6", "127.0.0.5")
+        ip = If(ip, If(kind = "ADAM", "127.0.0.6", "127.0.0.5"))
         Return SyvenorStartTests.Open(True, Sub() File.WriteAllText(Path.Combine(SyvenorStartTests.ExeDir, "GeneralData", "RelayControllersFile.dat"),
             "Comm	ID	Institution	Model	IP	SerialAddress	serialCode	Status	Enable" & vbCrLf &
             "String	String	String	String	String	String	String	Boolean	Boolean" & vbCrLf &
@@ -148,6 +148,17 @@ Public Class SchedulerTests
             Close(frm)
         End Try
         Assert.Equal({True, False, True, False, True, False}, BoardOutputs(kind))
+    End Sub
+
+    <Fact>
+    Public Sub StatusView_ShowsABoardThatDoesNotAnswer_InRed()
+        Dim frm = Open("IAHAL", ip:="127.0.0.9")
+        Try
+            SyvenorStartTests.Pump(1.5)
+            Assert.Contains("<span style=""color: red"">Main: 127.0.0.9 : IA Err", M(M(frm, "ucMain1"), "UcHtmlShower1").prBody)
+        Finally
+            Close(frm)
+        End Try
     End Sub
 
     <Theory>
