@@ -884,7 +884,8 @@ Public Class frmCalendar
                 End If
         End Select
 
-        Convert_JD_To_Row_Col(JD, myRow, myCol, myCalendarType, myYearNum)
+        ' The table's days are whole JDs at time zone 0, so the zone goes in before the day is taken.
+        Convert_JD_To_Row_Col(JD + frmMain.prLocation.nTimeZone / 24, myRow, myCol, myCalendarType, myYearNum)
 
         dg1.CurrentCell = dg1(myCol, myRow)
     End Sub
