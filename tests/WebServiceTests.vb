@@ -157,7 +157,9 @@ Public Class WebServiceTests
     Public Sub NewVersion_FromTheUpdateSitesDate_OrTheFallbackWhenNothingAnswers()
         Dim dir = Path.Combine(Root, "update", "storage", "updateFiles")
         Directory.CreateDirectory(dir)
-        File.WriteAllText(Path.Combine(dir, "Smart_Control.exe"), "new")
+        For Each f In {"Smart_Control.exe", "cls_Check_Client_Status.dll", "Proj_Get_IA_Data.dll", "UpdateProgram.exe"}
+            File.WriteAllText(Path.Combine(dir, f), "new " & f)
+        Next
         Dim served As New Date(2031, 2, 3, 4, 5, 6)
         File.SetLastWriteTime(Path.Combine(dir, "Smart_Control.exe"), served)
         Dim getVersionDate = ProgramType("modNewVersion").GetMethod("GetVersionDate", BindingFlags.Static Or BindingFlags.NonPublic)
@@ -168,6 +170,11 @@ Public Class WebServiceTests
         Try
             WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:8731/") ' as SYVENOR.exe.config sets it
             Assert.Equal(served, getVersionDate.Invoke(Nothing, {url}))
+            ' GetVersionDate leaves its response open, holding one of the two connections to the site.
+            Dim downloads = Path.Combine(ProgramType("modPublic1").GetField("MainPath", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing), "Downloads")
+            If Directory.Exists(downloads) Then Directory.Delete(downloads, True)
+            ProgramType("modNewVersion").GetMethod("DownloadNewFiles", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, Nothing)
+            Assert.Equal("new UpdateProgram.exe", File.ReadAllText(Path.Combine(downloads, "UpdateProgram.exe")))
             frm.CheckForNewVersion()
             Assert.True(icon.Visible)
             WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.9:8731/")
