@@ -157,6 +157,11 @@ Public Class frmEditPackages
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         Me.Close()
     End Sub
+    Private Sub frmEditPackages_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' The closed grid lets go of the shared packages view: under Mono it stays bound and the
+        ' next editor's grid no longer hears the view's changes.
+        dg.DataSource = Nothing
+    End Sub
     Private Sub btnColor_Click(sender As Object, e As EventArgs) Handles btnColor.Click
         Dim c As New ColorDialog
         c.Color = txtName.BackColor
@@ -218,7 +223,8 @@ Public Class frmEditPackages
         If a <> vbYes Then Exit Sub
         Try
             Dim b As Integer = prRowIndex
-            dg.Rows.RemoveAt(prRowIndex)
+            ' The package's row is deleted in the grid's view (Mono's grid removes only its own row).
+            DvPackages(prRowIndex).Delete()
             dg.Refresh()
             ' Delete is only enabled for index 1 and up, so moving up one row never goes below 0.
             prRowIndex = b - 1

@@ -65,7 +65,7 @@ Public Class frmMain
     End Property
 
     ''' <summary>
-    ''' Without editing rights the edit state (0) can't be chosen.
+    ''' Without editing rights the edit state (0) can't be chosen and the relay tiles open no editor.
     ''' </summary>
     Public Property prEditingRights As Boolean
         Get
@@ -74,6 +74,9 @@ Public Class frmMain
         Set(value As Boolean)
             myEditingRights = value
             tsbEdit.Enabled = value
+            For Each Relay As ucRelayProperties In ucMain1.ucRelays1
+                Relay.prEditingRights = value
+            Next
         End Set
     End Property
 

@@ -410,7 +410,7 @@ Public Class frmOptions
         If Me.cmbDigitalInputCount.Focused = False Then Exit Sub
         With pSettings
             .DigitalInputCount = Val(Me.cmbDigitalInputCount.Text)
-            ReDim cDryContact1(.RelaysControllerCount - 1, .DigitalInputCount - 1)
+            ReDim Preserve cDryContact1(.RelaysControllerCount - 1, .DigitalInputCount - 1)
             Dim i As Int16
             Dim j As Int16
             For i = 0 To CType(.RelaysControllerCount - 1, Int16)

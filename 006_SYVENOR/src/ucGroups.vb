@@ -242,8 +242,14 @@ Public Class ucGroups
     Private Sub DG1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgGroups.CellContentClick
         prRowIndex = e.RowIndex
     End Sub
+    ''' <summary>
+    ''' Selects the group that the calendar gives the date on screen (IDs compared as numbers).
+    ''' </summary>
     Public Sub FindTable()
-
+        Dim ID As String = Get_Suitable_Group_ID(frmMain.ucMain1.prDate, True, prClassIndex)
+        For i As Int16 = 0 To DtGroups(prClassIndex).Rows.Count - 1
+            If Val(DtGroups(prClassIndex).Rows(i)("ID")) = Val(ID) Then prRowIndex = i : Exit Sub
+        Next
     End Sub
 
     Dim myIsJewish As Boolean

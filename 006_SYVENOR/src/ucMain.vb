@@ -377,6 +377,8 @@ Partial Public Class ucMain
         Dim se_idx As Short = GetIndex(prRcIndex, RelayIndex)
 
         DvRelaysProperties(se_idx).Item("Package_ID") = PackageID
+        ' The packages' relay lists (the highlight and the package events use them) follow.
+        SetDescColumn()
         frmMain.prFilesChanged = True
     End Sub
     Public Sub ucHas_Package_Changed_Sub(Has_Package As Boolean, ByVal Tag As String)
