@@ -27,6 +27,10 @@ Public Class SyvenorStartTests
     ''' <summary>Opens the main form; fresh = the starter data of 006 copied over the data beside the exe
     ''' (and then changed by prepare, when given).</summary>
     Friend Shared Function Open(fresh As Boolean, Optional prepare As Action = Nothing) As SYVENOR.frmMain
+        ' A main form that an earlier test left open would be handed back without a new Load.
+        For Each f In Application.OpenForms.OfType(Of SYVENOR.frmMain)().ToArray()
+            f.Close()
+        Next
         If fresh Then
             Dim src = Path.Combine(ExeDir, "..", "..", "006_SYVENOR", "src")
             For Each f In Directory.GetFiles(Path.Combine(src, "GeneralData"))
