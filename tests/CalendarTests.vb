@@ -54,7 +54,7 @@ Public Class CalendarTests
     End Sub
 
     <Fact>
-    Public Sub MonthlyCalendar_InSimulation_ChooseADay_NextMonth_TimePicker_BackToNow()
+    Public Sub MonthlyCalendar_InSimulation_ChooseADay_NextMonth_TimePicker_BackToNow_RealTimeAfter20Minutes()
         Dim frm = SyvenorStartTests.Open(True)
         Dim uc As SYVENOR.ucMain = C(Of Object)(frm, "ucMain1")
         Dim mc = uc.ucMonthlyCal1
@@ -76,6 +76,10 @@ Public Class CalendarTests
         C(Of Button)(mc, "btnNowLeft").Focus()
         C(Of Button)(mc, "btnNowLeft").PerformClick()
         Assert.InRange((uc.prDate - Now).TotalSeconds, -5, 1)
+        Dim back = C(Of Timer)(uc, "tmrTurnRealTime")             ' simulation ends after 20 minutes
+        Assert.True(back.Enabled And back.Interval = 1200000)
+        GetType(Timer).GetMethod("OnTick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(back, {EventArgs.Empty})
+        Assert.Equal(2, CInt(uc.prState))
         frm.Close()
     End Sub
 End Class
