@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -8,20 +7,12 @@ Imports Xunit
 Public Class CalendarTests
     ''' <summary>A control or field of the program's forms by name.</summary>
     Private Shared Function C(Of T)(o As Object, name As String) As T
-        Const F = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim p = o.GetType().GetProperty(name, F)
-        Return If(p IsNot Nothing, p.GetValue(o), o.GetType().GetField(name, F).GetValue(o))
+        Return SyvenorStartTests.M(o, name)
     End Function
 
     ''' <summary>Opens the group calendar of class A from its toolbar button; act runs while it is shown.</summary>
     Private Shared Sub WithCalendar(uc As SYVENOR.ucMain, act As Action(Of SYVENOR.frmCalendar))
-        Dim t As New Timer With {.Interval = 300, .Enabled = True}
-        AddHandler t.Tick, Sub()
-                               t.Stop()
-                               act(uc.frmCal1(0))
-                           End Sub
-        C(Of ToolStripButton)(uc.ucGroups(0), "tsbCalendar").PerformClick()
-        t.Dispose()
+        SyvenorStartTests.Drive(Sub() C(Of ToolStripButton)(uc.ucGroups(0), "tsbCalendar").PerformClick(), Sub(f) act(f))
     End Sub
 
     <Fact>
@@ -63,7 +54,7 @@ Public Class CalendarTests
         C(Of RadioButton)(mc, "rbnCivil").Checked = True
         Assert.Equal("Civil", uc.prCalendarType)
         Dim cell = mc.DaysArr(3, 4)
-        GetType(Control).GetMethod("OnMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(cell, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+        SyvenorStartTests.Run(cell, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
         Assert.Equal(New Date(cell.conCivilDate.Year, cell.conCivilDate.Month, cell.conCivilDate.Day), uc.prDate.Date)
         Assert.True(cell.conIsSelected)
         Dim month = C(Of ComboBox)(mc, "cmbLmonth")
@@ -78,7 +69,7 @@ Public Class CalendarTests
         Assert.InRange((uc.prDate - Now).TotalSeconds, -5, 1)
         Dim back = C(Of Timer)(uc, "tmrTurnRealTime")             ' simulation ends after 20 minutes
         Assert.True(back.Enabled And back.Interval = 1200000)
-        GetType(Timer).GetMethod("OnTick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(back, {EventArgs.Empty})
+        SyvenorStartTests.Run(back, "OnTick", EventArgs.Empty)
         Assert.Equal(2, CInt(uc.prState))
         frm.Close()
     End Sub

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports SYVENOR
 Imports Xunit
@@ -12,31 +11,12 @@ Public Class JobsTests
         Return SyvenorStartTests.M(o, name)
     End Function
 
-    ''' <summary>A field or method of the program's objects, or of its modules given by name.</summary>
     Private Shared Function Run(o As Object, name As String, ParamArray args() As Object) As Object
-        Const F = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim t = If(TypeOf o Is String, GetType(frmMain).Assembly.GetType("SYVENOR." & o), o.GetType())
-        o = If(TypeOf o Is String, Nothing, o)
-        If t.GetField(name, F) IsNot Nothing Then Return t.GetField(name, F).GetValue(o)
-        Return t.InvokeMember(name, F Or BindingFlags.InvokeMethod, Nothing, o, args)
+        Return SyvenorStartTests.Run(o, name, args)
     End Function
 
-    ''' <summary>Runs open (which shows a modal dialog), then one step a tick on the form on top; a
-    ''' Nothing step waits a tick.</summary>
     Private Shared Sub Drive(open As Action, ParamArray steps() As Action(Of Form))
-        Dim queue As New Queue(Of Action(Of Form))(steps)
-        Dim t As New Timer With {.Interval = 300, .Enabled = True}
-        AddHandler t.Tick, Sub()
-                               Dim top = Application.OpenForms.Cast(Of Form)().Last()
-                               If top.GetType().Name = "MessageBoxForm" Then
-                                   top.DialogResult = DialogResult.Yes
-                               ElseIf queue.Count > 0 Then
-                                   Dim s = queue.Dequeue()
-                                   If s IsNot Nothing Then top.BeginInvoke(Sub() s(top))
-                               End If
-                           End Sub
-        open()
-        t.Dispose()
+        SyvenorStartTests.Drive(open, steps)
     End Sub
 
     Private Shared Sub Click(o As Object, name As String)

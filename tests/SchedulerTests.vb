@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.IO.Ports
-Imports System.Reflection
 Imports SYVENOR
 Imports Xunit
 
@@ -15,10 +14,7 @@ Public Class SchedulerTests
 
     ''' <summary>A shared member (field, property or method) of the program's modules or classes, by name.</summary>
     Private Shared Function Prog(typeName As String, name As String, ParamArray args() As Object) As Object
-        Const F = BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim t = GetType(frmMain).Assembly.GetType("SYVENOR." & typeName)
-        If t.GetField(name, F) IsNot Nothing Then Return t.GetField(name, F).GetValue(Nothing)
-        Return t.InvokeMember(name, F Or BindingFlags.InvokeMethod Or BindingFlags.GetProperty, Nothing, Nothing, args)
+        Return SyvenorStartTests.Run(typeName, name, args)
     End Function
 
     Private Shared Function M(o As Object, name As String) As Object

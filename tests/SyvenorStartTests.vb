@@ -16,6 +16,35 @@ Public Class SyvenorStartTests
         Return If(p IsNot Nothing, p.GetValue(o), o.GetType().GetField(name, F).GetValue(o))
     End Function
 
+    ''' <summary>A field, property or method of the program's objects, or of its modules given by name.</summary>
+    Friend Shared Function Run(o As Object, name As String, ParamArray args() As Object) As Object
+        Const F = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim t = If(TypeOf o Is String, GetType(SYVENOR.frmMain).Assembly.GetType("SYVENOR." & o), o.GetType())
+        o = If(TypeOf o Is String, Nothing, o)
+        If t.GetField(name, F) IsNot Nothing Then Return t.GetField(name, F).GetValue(o)
+        Return t.InvokeMember(name, F Or BindingFlags.InvokeMethod Or BindingFlags.GetProperty, Nothing, o, args)
+    End Function
+
+    ''' <summary>Runs open (which shows a modal dialog), then one step a tick on the form on top; a
+    ''' Nothing step waits a tick. Message boxes are answered Yes; their texts are returned.</summary>
+    Friend Shared Function Drive(open As Action, ParamArray steps() As Action(Of Form)) As List(Of String)
+        Dim texts As New List(Of String), queue As New Queue(Of Action(Of Form))(steps)
+        Dim t As New Timer With {.Interval = 300, .Enabled = True}
+        AddHandler t.Tick, Sub()
+                               Dim top = Application.OpenForms.Cast(Of Form)().Last()
+                               If top.GetType().Name = "MessageBoxForm" Then
+                                   texts.Add(CStr(M(top, "msgbox_text")))
+                                   top.DialogResult = DialogResult.Yes
+                               ElseIf queue.Count > 0 Then
+                                   Dim s = queue.Dequeue()
+                                   If s IsNot Nothing Then top.BeginInvoke(Sub() s(top))
+                               End If
+                           End Sub
+        open()
+        t.Dispose()
+        Return texts
+    End Function
+
     Friend Shared Sub Pump(seconds As Double)
         Dim t = Date.Now.AddSeconds(seconds)
         Do While Date.Now < t

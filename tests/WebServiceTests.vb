@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Net
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -43,47 +42,12 @@ Public Class WebServiceTests
         Assert.Equal("File not found: missing.txt", ws.ReadText("missing.txt", User, Key))
     End Sub
 
-    ''' <summary>A member of the program's objects by name (controls are Friend), public or not; o may be
-    ''' a Type for a shared member.</summary>
     Private Shared Function M(o As Object, name As String) As Object
-        Const F = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim t = If(TypeOf o Is Type, CType(o, Type), o.GetType())
-        Dim target = If(TypeOf o Is Type, Nothing, o)
-        Dim p = t.GetProperty(name, F)
-        Return If(p IsNot Nothing, p.GetValue(target), t.GetField(name, F).GetValue(target))
+        Return SyvenorStartTests.M(o, name)
     End Function
 
-    Private Shared Function ProgramType(name As String) As Type
-        Return GetType(SYVENOR.frmMain).Assembly.GetType("SYVENOR." & name)
-    End Function
-
-    ''' <summary>The program's main form (frmMain's default instance), shown.</summary>
-    Private Shared Function MainForm() As SYVENOR.frmMain
-        Dim frm As SYVENOR.frmMain = M(M(ProgramType("My.MyProject"), "Forms"), "frmMain")
-        frm.Show()
-        Application.DoEvents()
-        Return frm
-    End Function
-
-    ''' <summary>Runs open, which shows a modal dialog; then, one a tick, each step on the dialog on top.
-    ''' Message boxes are answered OK; their texts are returned.</summary>
     Private Shared Function Drive(open As Action, ParamArray steps() As Action(Of Form)) As List(Of String)
-        Dim texts As New List(Of String), queue As New Queue(Of Action(Of Form))(steps)
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               Dim top = Application.OpenForms.Cast(Of Form)().Last()
-                               If top.GetType().Name = "MessageBoxForm" Then
-                                   texts.Add(CStr(M(top, "msgbox_text")))
-                                   top.Close()
-                               ElseIf queue.Count > 0 Then
-                                   Dim s = queue.Dequeue()
-                                   top.BeginInvoke(Sub() s(top))
-                               End If
-                           End Sub
-        t.Start()
-        open()
-        t.Dispose()
-        Return texts
+        Return SyvenorStartTests.Drive(open, steps)
     End Function
 
     Private Shared Function Mails(op As String) As String()
@@ -94,7 +58,7 @@ Public Class WebServiceTests
     Public Sub Options_ListsTheAppLogins_AndSendsTheFeedbackMail()
         Dim ws As New cWsGarlevik.cWsGarlevik
         ws.uploadText("Client7_RelaysProperties.txt", "x", User, Key)
-        Dim frm = MainForm()
+        Dim frm = SyvenorStartTests.Open(False)
         Dim names As New List(Of String)
         Dim texts = Drive(Sub() CType(M(frm, "tsbOptions"), ToolStripButton).PerformClick(),
             Sub(f)
@@ -113,7 +77,7 @@ Public Class WebServiceTests
 
     <Fact>
     Public Sub OfferLicence_SendLaterKeepsTheData_SendMailsTheRequest()
-        Dim frm = MainForm()
+        Dim frm = SyvenorStartTests.Open(False)
         Dim fill = Sub(f As Form)
                        For Each x In {"txtCityName:Haifa", "txtClientName:Shul", "txtContactName:Dan", "txtPhoneNum:04-1234567", "txtMailAddress:dan@example.com", "txtComments:renew"}
                            CType(M(CType(f, SYVENOR.frmOfferLicence).uc1, x.Split(":"c)(0)), TextBox).Text = x.Split(":"c)(1)
@@ -139,17 +103,17 @@ Public Class WebServiceTests
 
     <Fact>
     Public Sub InfoMail_IsSavedButNotSent_WhileTheLicenceStatusIsRefused()
-        Dim frm = MainForm()
+        Dim frm = SyvenorStartTests.Open(False)
         Dim uc As SYVENOR.ucMain = M(frm, "ucMain1")
         Dim until = Now.AddSeconds(10)
         Do Until uc.StatusChecked OrElse Now > until
             Application.DoEvents()
         Loop
-        CType(M(ProgramType("modPublic1"), "pSettings"), SYVENOR.cSettings).SendMails = True
+        CType(SyvenorStartTests.Run("modPublic1", "pSettings"), SYVENOR.cSettings).SendMails = True
         Dim info = "Info " & Guid.NewGuid().ToString()
         uc.prInfo = info
         Assert.Equal("Status_Off", uc.prClientStatus)
-        Assert.Contains(info, File.ReadAllText(Path.Combine(Path.GetDirectoryName(ProgramType("frmMain").Assembly.Location), "GeneralData", "Info.txt")))
+        Assert.Contains(info, File.ReadAllText(Path.Combine(SyvenorStartTests.ExeDir, "GeneralData", "Info.txt")))
         Assert.Empty(Mails("SendInfoMail"))
     End Sub
 
@@ -162,23 +126,22 @@ Public Class WebServiceTests
         Next
         Dim served As New Date(2031, 2, 3, 4, 5, 6)
         File.SetLastWriteTime(Path.Combine(dir, "Smart_Control.exe"), served)
-        Dim getVersionDate = ProgramType("modNewVersion").GetMethod("GetVersionDate", BindingFlags.Static Or BindingFlags.NonPublic)
         Dim url = "http://www.vendor.example/storage/updateFiles/Smart_Control.exe"
-        Dim frm = MainForm()
+        Dim frm = SyvenorStartTests.Open(False)
         Dim icon As NotifyIcon = M(frm, "NotifyIconNewVersion")
         Dim saved = WebRequest.DefaultWebProxy
         Try
             WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:8731/") ' as SYVENOR.exe.config sets it
-            Assert.Equal(served, getVersionDate.Invoke(Nothing, {url}))
+            Assert.Equal(served, SyvenorStartTests.Run("modNewVersion", "GetVersionDate", url))
             ' GetVersionDate leaves its response open, holding one of the two connections to the site.
-            Dim downloads = Path.Combine(ProgramType("modPublic1").GetField("MainPath", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing), "Downloads")
+            Dim downloads = Path.Combine(SyvenorStartTests.Run("modPublic1", "MainPath"), "Downloads")
             If Directory.Exists(downloads) Then Directory.Delete(downloads, True)
-            ProgramType("modNewVersion").GetMethod("DownloadNewFiles", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, Nothing)
+            SyvenorStartTests.Run("modNewVersion", "DownloadNewFiles")
             Assert.Equal("new UpdateProgram.exe", File.ReadAllText(Path.Combine(downloads, "UpdateProgram.exe")))
             frm.CheckForNewVersion()
             Assert.True(icon.Visible)
             WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.9:8731/")
-            Assert.Equal(New Date(2000, 1, 1), getVersionDate.Invoke(Nothing, {url}))
+            Assert.Equal(New Date(2000, 1, 1), SyvenorStartTests.Run("modNewVersion", "GetVersionDate", url))
             frm.CheckForNewVersion()
             Assert.False(icon.Visible)
         Finally
