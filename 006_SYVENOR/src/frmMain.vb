@@ -15,7 +15,8 @@ Public Class frmMain
     Private InterfaceLanguage As Byte
 
     ''' <summary>
-    ''' Set by every edit of the tables; closing saves them when it is set.
+    ''' Set by every edit of the tables. Closing saves every table whether it is set or not, and
+    ''' clears it.
     ''' </summary>
     Public Property prFilesChanged As Boolean
         Get
