@@ -92,7 +92,9 @@ Public Class SyvenorStartTests
         ShowEvents(uc)
         Dim rules As DataView = CType(M(uc.ucRules1, "dgRules"), DataGridView).DataSource
         Assert.True(rules.Table.Columns.Contains("EventText"))
-        Assert.Equal("Default", CType(M(uc.ucGroups(0), "dgGroups"), DataGridView).Rows(0).Cells("Name").Value)
+        Dim groups As DataGridView = M(uc.ucGroups(0), "dgGroups")
+        Assert.Equal({"Default", "שם"}, {CStr(groups.Rows(0).Cells("Name").Value), groups.Columns("Name").HeaderText})
+        Assert.StartsWith("SYVENOR - ", frm.Text)
         Assert.Equal(Date.Now.Month, uc.ucMonthlyCal1.conCivilDate.Month)
         Assert.Equal("Jerusalem", frm.prLocation.EngName)
         frm.Close()

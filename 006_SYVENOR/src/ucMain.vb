@@ -1442,6 +1442,7 @@ Partial Public Class ucMain
         For i As Short = 0 To 1
             ucGroups(i) = New ucGroups
             ucGroups(i).prClassIndex = i
+            ucGroups(i).prInterfaceLanguage = pSettings.InterfaceLanguage
             ucGroups(i).Dock = DockStyle.Fill
             AddHandler ucGroups(i).dtGroups_Changed, AddressOf Groups_Changed_Sub
             AddHandler ucGroups(i).SelGroupName_Changed, AddressOf Sel_Group_Name_Changed_Sub
