@@ -181,6 +181,7 @@ Partial Class ucGroups
         Me.dgGroups.Location = New System.Drawing.Point(0, 54)
         Me.dgGroups.Name = "dgGroups"
         Me.dgGroups.ReadOnly = True
+        Me.dgGroups.RowTemplate.Height = 36
         Me.dgGroups.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgGroups.Size = New System.Drawing.Size(507, 239)
         Me.dgGroups.TabIndex = 193
