@@ -21,7 +21,7 @@ Public Class CalendarTests
         Dim frm = SyvenorStartTests.Open(True, Sub() File.AppendAllText(groups, "Second" & vbTab & "True" & vbTab & "-16744448" & vbTab & "-1" & vbTab & "0001.00" & vbTab & "1" & vbCrLf))
         Dim uc As SYVENOR.ucMain = C(Of Object)(frm, "ucMain1")
         uc.prCalendarType = "Civil"
-        Dim fridays As String() = Nothing, sundays As String() = Nothing, current As DataGridViewCell = Nothing
+        Dim fridays As String() = Nothing, sundays As String() = Nothing, current As DataGridViewCell = Nothing, year As String = Nothing
         WithCalendar(uc, Sub(cal)
                              C(Of ComboBox)(cal, "cmbSelGroup").SelectedIndex = 1
                              C(Of ToolStripMenuItem)(cal, "tsmiFriday").PerformClick()
@@ -30,6 +30,7 @@ Public Class CalendarTests
         WithCalendar(uc, Sub(cal)
                              Dim dg = C(Of DataGridView)(cal, "dg1")
                              current = dg.CurrentCell
+                             year = C(Of Label)(cal, "lblYear").Text
                              C(Of ComboBox)(cal, "cmbSelGroup").SelectedIndex = 1
                              C(Of ToolStripMenuItem)(cal, "tsmiSundays").PerformClick()
                              C(Of ToolStripMenuItem)(cal, "tsmiRestore").PerformClick()
@@ -40,6 +41,7 @@ Public Class CalendarTests
         Assert.Equal({"0001.00", "0001.00"}, fridays)
         Assert.Equal({"0000.00", "0000.00"}, sundays)
         Assert.Equal(CInt(Date.Today.DayOfWeek), current.ColumnIndex)
+        Assert.Equal("שנת " & Date.Today.Year, year)          ' the interface language (Hebrew) reaches the calendar
         Assert.Equal(Date.Today.ToString("MMM d , yyyy", Globalization.CultureInfo.InvariantCulture), Split(current.Value, vbNewLine)(1))
         frm.Close()
     End Sub

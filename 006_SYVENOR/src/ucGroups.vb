@@ -610,6 +610,7 @@ Public Class ucGroups
             With .frmCal1(prClassIndex)
 
                 .conClassIndex = prClassIndex
+                .conInterfaceLanguage = InterfaceLanguage
                 .conCalendarType = pSettings.sel_Calendar_Type
                 .ShowDialog()
             End With
