@@ -118,7 +118,7 @@ Public Class WebServiceTests
     End Sub
 
     <Fact>
-    Public Sub NewVersion_FromTheUpdateSitesDate_OrTheFallbackWhenNothingAnswers()
+    Public Sub NewVersion_RepeatedChecksGetTheUpdateSitesDate_ThenTheDownload_OrTheFallbackWhenNothingAnswers()
         Dim dir = Path.Combine(Root, "update", "storage", "updateFiles")
         Directory.CreateDirectory(dir)
         For Each f In {"Smart_Control.exe", "cls_Check_Client_Status.dll", "Proj_Get_IA_Data.dll", "UpdateProgram.exe"}
@@ -132,8 +132,9 @@ Public Class WebServiceTests
         Dim saved = WebRequest.DefaultWebProxy
         Try
             WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:8731/") ' as SYVENOR.exe.config sets it
-            Assert.Equal(served, SyvenorStartTests.Run("modNewVersion", "GetVersionDate", url))
-            ' GetVersionDate leaves its response open, holding one of the two connections to the site.
+            For i = 1 To 3      ' each check lets go of its connection (two are allowed to the proxy)
+                Assert.Equal(served, SyvenorStartTests.Run("modNewVersion", "GetVersionDate", url))
+            Next
             Dim downloads = Path.Combine(SyvenorStartTests.Run("modPublic1", "MainPath"), "Downloads")
             If Directory.Exists(downloads) Then Directory.Delete(downloads, True)
             SyvenorStartTests.Run("modNewVersion", "DownloadNewFiles")

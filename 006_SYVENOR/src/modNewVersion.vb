@@ -13,9 +13,9 @@ Module modNewVersion
             webreq = DirectCast(WebRequest.Create(FileName), HttpWebRequest)
             webreq.Credentials = New NetworkCredential
             webreq.Method = "GET"
-            Dim res As HttpWebResponse
-            res = DirectCast(webreq.GetResponse(), HttpWebResponse)
-            Return res.LastModified
+            Using res As HttpWebResponse = DirectCast(webreq.GetResponse(), HttpWebResponse)
+                Return res.LastModified
+            End Using
 
         Catch ex As Exception
             Dim d As New Date(2000, 1, 1)
