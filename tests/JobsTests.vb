@@ -183,4 +183,25 @@ Public Class JobsTests
             frm.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Options_NewPlaceInTheDefaultList_OpensTheEditor_AndSaveWritesThePlace()
+        Dim frm = SyvenorStartTests.Open(True)
+        Drive(Sub() Click(frm, "tsbOptions"),
+              Sub(f)
+                  CType(M(f, "rbnLocation"), RadioButton).Checked = True
+                  Click(M(f, "ucLoaction1"), "BtnNewPlace")
+              End Sub,
+              Sub(f)
+                  If TypeOf f IsNot FrmEditLocation Then Exit Sub
+                  CType(M(f, "txtEditEngName"), TextBox).Text = "Testville"
+                  Click(f, "btnOK")
+              End Sub,
+              Sub(f)
+                  Click(M(f, "ucLoaction1"), "BtnSavePlaceFile")
+                  Click(f, "BtnOK")
+              End Sub)
+        frm.Close()
+        Assert.Matches("\tTestville\t[^\r\n]*\tElse\r?\n", File.ReadAllText(Path.Combine(SyvenorStartTests.ExeDir, "World.plc")))
+    End Sub
 End Class

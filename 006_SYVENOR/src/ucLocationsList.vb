@@ -130,13 +130,14 @@ Public Class ucLocationsList
         Return DR
     End Function
 	''' <summary>
-	''' Unlike GetDefaultLocationRow, this also sets Region to "Israel", and Candle_Light_Time
-	''' defaults to 20 minutes before sunset.
+	''' Unlike GetDefaultLocationRow, this also sets Region, to one that the shown list holds
+	''' ("Israel" or "Else", see RefreshDataView), and Candle_Light_Time defaults to 20 minutes
+	''' before sunset.
 	''' </summary>
 	Public Sub SetDefaultLocation(ByRef drv As DataRowView)
 		Try
 			With drv
-				.Item("Region") = "Israel"
+				.Item("Region") = If(pSettings.IsraelLicence, "Israel", "Else")
 				.Item("PlaceHeight") = 0
 				.Item("Latitude") = 0
 				.Item("Longitude") = 0
