@@ -162,8 +162,8 @@ Public Class cAdam
     End Sub
     Public Sub AdamOff()
 
-        ' Disconnect runs only while prStatus is True.
-        If (prStatus) Then
+        ' Disconnect runs while prStatus is True or the socket is still connected.
+        If (prStatus OrElse adamModbus.Connected) Then
             prStatus = False
             adamModbus.Disconnect()
 

@@ -62,6 +62,12 @@ Public Class AdamSocket
         End If
     End Sub
 
+    Public ReadOnly Property Connected() As Boolean
+        Get
+            Return m_Client IsNot Nothing AndAlso m_Client.Connected
+        End Get
+    End Property
+
     Public Function Modbus() As ModbusTcp
         Return m_Modbus
     End Function
