@@ -591,6 +591,8 @@ Public Class cGet_IA_Data
 
                 End If
             Catch ex As Exception
+                prErrMsg = ex.Message
+                INSTR = ""
                 Return
             End Try
         End With
@@ -653,7 +655,7 @@ Public Class cGet_IA_Data
             Case ST_Wait_For_ID
                 If SpLit.Length > 1 Then
                     mySerialCode = Val(SpLit(1).Trim.Replace("ID", "")).ToString
-                    RaiseEvent ModelReceived(mySerialCode)
+                    RaiseEvent SerialCodeReceived(mySerialCode)
                     ' prStatus becomes True only once an ID reply is handled in this state.
                     prStatus = True
                 Else
