@@ -745,7 +745,7 @@ TablesOverByDT:
 
             ' Far from the meridian, the Moon is first moved in 10-minute steps until it crosses
             ' 180, so the linear step starts close.
-            If Math.Abs(AzDiff_180) > 30 And StarName = Star_Moon Then ReduceDiff(MA_JD, AzDiff_180, TP)
+            If Math.Abs(AzDiff_180) > 30 And StarName = Star_Moon Then ReduceDiff(MA_JD, AzDiff_180, TP) : sngAz = AzDiff_180 + 180
 
             Dim Sign_Of_Diff As Short = -1
             If AzDiff_180 < 0 Then Sign_Of_Diff = 1
@@ -1156,7 +1156,7 @@ Start:
         'Cal Inital Hour Angle
         HA3 = HoursAngle(DeclAlt3, TP.nLatitude, ValueSAlt, 0)
         If HA3 = NoSetting Then
-            UTtransit = HA3
+            UTsetting = HA3
             UTrising = HA3
             ' With no crossing only the transit is refined, because the inner loop runs with dt =
             ' 0 only.
@@ -1203,8 +1203,10 @@ Start:
         Next i_Temp
 
         UTtransit = deltaLambdaM + j(0)
-        UTrising = deltaLambdaM + j(1)
-        UTsetting = deltaLambdaM + j(2)
+        If HA3 <> NoSetting Then
+            UTrising = deltaLambdaM + j(1)
+            UTsetting = deltaLambdaM + j(2)
+        End If
 
     End Sub
     ''' <summary>
@@ -1446,7 +1448,7 @@ Start:
         Return 1.02 / Tangent(StarAltitude + (10.3 / (StarAltitude + 5.11))) / 60
     End Function
     Public Function EarthRadius(ByVal Latitude As Single) As Double
-        Return 6378.14 * (0.9983271 + 0.0016764 * Cosine(2 * Latitude) - 0.0000035 * Math.Cos(4 * Latitude))
+        Return 6378.14 * (0.9983271 + 0.0016764 * Cosine(2 * Latitude) - 0.0000035 * Cosine(4 * Latitude))
     End Function
     ''' <summary>
     ''' Fills Star with the Sun's position for ET, a dynamical-time JD; ΔT is subtracted to get UT
@@ -1474,7 +1476,7 @@ Start:
         Star.Parallax = -ArcSine(Sine(Horizontal_Parralax) * Cosine(Star.GeoAltitude))
 
         Star.Refraction = AtmosphericRefraction(Star.GeoAltitude)
-        If Star.Altitude < -0.85 Then Star.Parallax = 0 : Star.Refraction = 0
+        If Star.GeoAltitude < -0.85 Then Star.Parallax = 0 : Star.Refraction = 0
         Star.Altitude = Star.GeoAltitude + Star.Parallax + Star.Refraction
 
         Star.Azimuth = Azimuth(Star.HourAngle, Star.Declination, TP.nLatitude)
