@@ -273,8 +273,9 @@ Public Module ModCalculateZmanim
                     Dim DayIndex As Int16 = 1
                     Dim DayofWeek As Int16
                     For DayofWeek = 1 To 7
-                        AfterZmanTime = CalculateZmanFun(JD + DayofWeek - SelectedDay, i_i, dtZmanim, MasterPlace, dtLocations, False) - DayofWeek + 1
-                        If AfterZmanTime < LowestZmanTime Then
+                        Dim DayZmanTime As Double = CalculateZmanFun(JD + DayofWeek - SelectedDay, i_i, dtZmanim, MasterPlace, dtLocations, False)
+                        AfterZmanTime = DayZmanTime - DayofWeek + 1
+                        If DayZmanTime >= 0 AndAlso AfterZmanTime < LowestZmanTime Then
 
                             LowestZmanTime = AfterZmanTime
                             DayIndex = DayofWeek
@@ -1080,6 +1081,7 @@ Err_:
                 Catch ex As Exception
 
                     If ShowMsgBox Then MsgBox("ZmanimTable_Save_Or_Open" & vbNewLine & ex.Message)
+                    Return False
                 End Try
             Case Microsoft.VisualBasic.OpenMode.Output   'save 
                 Try
