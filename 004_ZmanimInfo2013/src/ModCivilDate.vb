@@ -454,7 +454,7 @@ L0:
                         Sp = (HyStart - DaysToAdd) + 6
                         If DaysToAdd <= 6 Then Sp -= 7
                         Dim tmpHeb As CSS.Hebrew_Date
-                        tmpHeb = HebrewDate(HY, 1, 10, 2)
+                        tmpHeb = HebrewDate(HY + 1, 1, 10, 2)
                         HyEnd = HebDateToJd(tmpHeb, TpNoSummerTime.nTimeZone)
 
                         DaysToAdd = JdToDay(HyEnd, TpNoSummerTime.nSummer + TpNoSummerTime.nTimeZone)
@@ -1328,9 +1328,9 @@ L0:
                 Dim WithPsukim As Boolean = Details.Contains("פסוקים")
                 S = HaftaraString(HebDate, "ספרדים", IsChool(TP), TextLanguage, WithPsukim)
 
-            Case 21
+            Case "21"
                 S = "   "
-            Case 22
+            Case "22"
                 S = " --- "
 
             Case "Mashiv Haruach"
@@ -1543,7 +1543,7 @@ L0:
                 End Select
 
             Case "Month && Day"
-                Return Ldate(JD, TP.nTimeZone, TP.nSummer, "mmm/dd")
+                Return Ldate(JD, TP.nTimeZone, TP.nSummer, "mmm-dd")
 
             Case "Days from year start"
                 Dim YearStart, YearEnd As Double
@@ -1574,7 +1574,7 @@ L0:
                 NewLdate(Ly, Lm, Ld, NewMonth, NewDay, True)
                 Return NewDay
 
-            Case 31 ' Civil Date For Lcal dll
+            Case "31" ' Civil Date For Lcal dll
                 NJDTLD(JD, Mr, Summer, Ly, Lm, Ld, Hours)
                 CCD = New Date(Ly, Lm, Ld)
                 ' Short Date follows the current culture.
@@ -1586,12 +1586,12 @@ L0:
                 NewLdate(Ly, Lm, Ld, NextMonth, DaySub, True)
                 Return LangLoaziMonthName(NextMonth, TextLanguage)
 
-            Case 26
+            Case "26"
                 NJDTLD(JD, Mr, Summer, Ly, Lm, Ld, Hours)
 
                 Return WeeklyDafYomi(JD, TP)
 
-            Case 27
+            Case "27"
                 Return LdateWeekly(JD, TP)
 
             Case "Julian Day"
