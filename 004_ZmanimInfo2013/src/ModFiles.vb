@@ -392,15 +392,15 @@ Public Module ModFiles
         Dim DirName As String
         Dim F As String
 
-        ' The result is set before renaming, so a failed rename still returns the underscored
+        ' The result is set only after renaming, so a failed rename returns the original
         ' path. Only the file name changes; the directory does not.
         ReplaceSpaceWith_ = FileName
         DirName = FI.DirectoryName
         F = FI.Name
         Try
             If F.Contains(" ") Then
-                ReplaceSpaceWith_ = DirName & "\" & F.Replace(" ", "_")
                 My.Computer.FileSystem.RenameFile(FileName, F.Replace(" ", "_"))
+                ReplaceSpaceWith_ = DirName & "\" & F.Replace(" ", "_")
             End If
         Catch ex As Exception
             MsgBox("ReplaceSpaceWith_ " & vbNewLine & ex.Message)
@@ -620,7 +620,7 @@ Public Module ModFiles
                     DR1.Item(J) = TL(J)
                 Catch ex As Exception
                     If TH(J) = ColumnOfDouble Then
-                        DR1.Item(J) = J
+                        DR1.Item(J) = DBNull.Value
                     End If
                 End Try
             Next
@@ -839,7 +839,7 @@ Public Module ModFiles
 
                     Dim S As String
                     If (DT.Columns(C).DataType Is GetType(System.DateTime)) Then
-                        S = StringsFunctions.ConvertDateToStr(CDate(DT.Rows(R)(C)), "dmy")
+                        S = If(IsDBNull(DT.Rows(R)(C)), "^^", StringsFunctions.ConvertDateToStr(CDate(DT.Rows(R)(C)), "dmy"))
                     Else
                         S = DT.Rows(R)(C).ToString
                         S = S.Replace(vbNewLine, "$$")
@@ -877,7 +877,7 @@ Public Module ModFiles
 
                     Dim S As String
                     If (DT.Columns(C).DataType Is GetType(System.DateTime)) Then
-                        S = StringsFunctions.ConvertDateToStr(CDate(DT.Rows(R)(C)), "dmy")
+                        S = If(IsDBNull(DT.Rows(R)(C)), "^^", StringsFunctions.ConvertDateToStr(CDate(DT.Rows(R)(C)), "dmy"))
                     Else
                         S = DT.Rows(R)(C).ToString
                         S = S.Replace(vbNewLine, "$$")
