@@ -292,6 +292,7 @@ Partial Public Module ModHebDate
         ' The longer spelling must be replaced first, because the shorter one is contained in it.
         HmonthName = HmonthName.Replace("מרחשוון", "חשון")
         HmonthName = HmonthName.Replace("חשוון", "חשון")
+        HmonthName = HmonthName.Replace("מרחשון", "חשון")
         HmonthName = HmonthName.Replace("מנחם אב", "אב")
         HmonthName = HmonthName.Replace("כסליו", "כסלו")
         HmonthName = HmonthName.Replace("סיוון", "סיון")
