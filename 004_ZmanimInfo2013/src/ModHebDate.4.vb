@@ -234,7 +234,7 @@ Partial Public Module ModHebDate
                     End Select
                 End If
                 Select Case Hdate.Day
-                    Case 61
+                    Case 6
                         If SelNusach = "ספרדי" Then
                             HebDayDescription = "בערב אומרים ברך עלינו"
                         Else
