@@ -652,7 +652,7 @@ Partial Public Module ModHebDate
                         If Heb Then
                             If Kria.Contains("/Shekalim") Then
                                 Kria = Kria.Replace("/Shekalim", "")
-                                Kria = "Sefer A - " & Kria
+                                If Not Kria.StartsWith("Sefer A - ", StringComparison.Ordinal) Then Kria = "Sefer A - " & Kria
                                 Kria = Kria & vbCrLf & FS & " Shekalim"
                                 Kria += " (Shemot 30,11)"
                             End If
@@ -670,7 +670,7 @@ Partial Public Module ModHebDate
                             End If
                             If Kria.Contains("/Hachodesh") Then
                                 Kria = Kria.Replace("/Hachodesh", "")
-                                Kria = "Sefer A - " & Kria
+                                If Not Kria.StartsWith("Sefer A - ", StringComparison.Ordinal) Then Kria = "Sefer A - " & Kria
                                 Kria = Kria & vbCrLf & FS & " Hachodesh"
                                 Kria += " (Shemot 12,1)"
                             End If
@@ -680,7 +680,7 @@ Partial Public Module ModHebDate
                             ' a leading space is removed before the reading is appended under FS.
                             If Kria.Contains("שקלים") Then
                                 Kria = Kria.Replace(" שקלים", "")
-                                Kria = "ספר א' - " & Kria
+                                If Not Kria.StartsWith("ספר א' - ", StringComparison.Ordinal) Then Kria = "ספר א' - " & Kria
                                 Kria = Kria & vbCrLf & FS & "שקלים"
                                 Kria += " (שמות ל,יא)"
                             End If
@@ -701,7 +701,7 @@ Partial Public Module ModHebDate
 
                             If Kria.Contains("החודש") Then
                                 Kria = Kria.Replace(" החודש", "")
-                                Kria = "ספר א' - " & Kria
+                                If Not Kria.StartsWith("ספר א' - ", StringComparison.Ordinal) Then Kria = "ספר א' - " & Kria
                                 Kria = Kria & vbCrLf & FS & "החודש"
                                 Kria += " (שמות יב,א)"
                             End If
