@@ -348,6 +348,7 @@ Do_S:
                 If MyHebDate.Day = 6 Then HagNameByDate = "א׳ דשבועות"
                 If MyHebDate.Day = 7 And Chool Then HagNameByDate = "ב׳ דשבועות"
             Case 11
+                If IsLeap(MyHebDate.Year) Then MyHebDate.Month += 1
                 HebNum = HebDateToDay(MyHebDate, 0)
                 ' The fast is on the 9th of Av unless that day is weekday 7. In that case it moves
                 ' to the 10th, which then falls on weekday 1.
