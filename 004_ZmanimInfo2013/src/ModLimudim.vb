@@ -744,7 +744,10 @@ Public Module ModLimudim
         DayOfWeekNum = JdToDay(JD, TP.nSummer + TP.nTimeZone)
         ' JD + 7 - weekday is day 7 of the same week.
         NJDTHD(JD + 7 - DayOfWeekNum, TP.nTimeZone, TP.nSummer, HYear, HMonth, HDay, HHours)
-        If Chag(HYear, HMonth, HMonth, IsChool(TP)) = "Hag" Then JD += 7
+        If Chag(HYear, HMonth, HDay, IsChool(TP)) = "חג" Then
+            JD += 7
+            NJDTHD(JD + 7 - DayOfWeekNum, TP.nTimeZone, TP.nSummer, HYear, HMonth, HDay, HHours)
+        End If
         ' Day 1 and day 7 get fixed labels, days 2 to 6 their weekday name.
         Select Case DayOfWeekNum
             Case 2 To 6
@@ -761,7 +764,7 @@ Public Module ModLimudim
         ParashaName = Parasha(ParashaDate, IsChool(TP), False)
         Pos = InStr(ParashaName, "שבת")
         If Pos > 0 And Pos > 2 Then ParashaName = Left(ParashaName, Pos - 2)
-        Return "חומש, " & DayName & "עם פרש^י"
+        Return "חומש " & ParashaName & ", " & DayName & " עם פרש^י"
     End Function
 
 #End Region
