@@ -158,7 +158,7 @@ Public Class cContent
                     .Rows(ir).Item(0) = dtZmanim.Rows(i).Item("ZmanName").Replace("'", "׳"c)
                     jx = dtZmanim.Rows(i).Item("Details").ToString
                     ' Rounding is fixed to "Closest" here, not read from the row's RoundRule.
-                    .Rows(ir).Item(1) = JdToZman(UTtimeArr(i), TP, dtZmanim.Rows(i).Item("ViewOption"), dtZmanim.Rows(i).Item("Lang"), "אשכנז", jx, "Closest")
+                    .Rows(ir).Item(1) = JdToZman(UTtimeArr(i), SP, dtZmanim.Rows(i).Item("ViewOption"), dtZmanim.Rows(i).Item("Lang"), "אשכנז", jx, "Closest")
                 End If
             Next
         End With
@@ -543,7 +543,7 @@ Public Class cContent
                     .Rows.Add()
                     Age += 1
                     ' Change Clock Summer/Winter area 
-                    If SelDllClock = 2 Then TP.nSummer = AutoSummerTime(NJD, TP) Else _
+                    If SelDllClock = 2 Then TP.nSummer = AutoSummerTime(JD, TP) Else _
                     TP.nSummer = SelDllClock
                     ' Following line summer change time (if זמן הקיץ האוטומטי). 
                     ' Copy the zmanim info. to the table****
@@ -863,7 +863,7 @@ Public Class cContent
             ' Copy the zmanim info. to the table****
             JD = JD1 + (dow - 1)
             ' Change Clock Summer/Winter area 
-            If SelDllClock = 2 Then TP.nSummer = AutoSummerTime(NJD, TP) Else _
+            If SelDllClock = 2 Then TP.nSummer = AutoSummerTime(JD, TP) Else _
             TP.nSummer = SelDllClock
             ' Following line summer change time (if זמן הקיץ האוטומטי). 
             CalculateZmanim(JD, dtZmanim, TP, dtLocations, -1)
@@ -1920,7 +1920,8 @@ Public Class cContent
         Dim ChoolInclude As Boolean = Not (IsChool(SP))
         Dim i As Short = 0, MaxR As String = "", gd() As String, TS As TimeSpan, Row16 As String
         MsgBox("מחייב הפעלת CHABAD.UniZman")
-        Dim HeYear As Int16 = InputBox("Input Hyear!", , 5771)
+        Dim HeYear As Int16
+        If Not Int16.TryParse(InputBox("Input Hyear!", , 5771), HeYear) Then Exit Sub
         Dim pp As Integer = 12
         If SignYear(HeYear) = "מעוברת" Then pp = 13
         MaxR = "Chabad " & Gim(HeYear, True)
