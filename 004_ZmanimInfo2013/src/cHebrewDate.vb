@@ -38,7 +38,7 @@ Public Class cHebrewDate
                 If ShowMsgBox Then MsgBox(value.Day.ToString + " יום לא חוקי")
                 Exit Property
             End If
-            If value.Month > HebMonthsCount(value.Year) Then
+            If value.Month > HebMonthsCount(value.Year) Or value.Month < 1 Then
                 If ShowMsgBox Then MsgBox(value.Month.ToString + " חודש לא חוקי")
                 Exit Property
             End If
