@@ -486,7 +486,7 @@ MoRehok:
         LAGs = (UTmoonset - UTsunset) * 24# * 60#
         If Math.Abs(LAGs) > 1000000 Then LAGs = 999
 
-        If Daz < 20 Then
+        If Math.Abs(Daz) < 20 Then
             Of1 = Daz
         Else
             Of1 = 20
@@ -548,7 +548,7 @@ no:
         Dim dKb2, dKb1 As Single
         dKb1 = Cosine(DeSun) * Sine(RaSun - RaMoon)
         dKb2 = Cosine(DeMoon) * Sine(DeSun) - Sine(DeMoon) * Cosine(DeSun) * Cosine(RaSun - RaMoon)
-        PostionAngle = ArcTangent(dKb1 / dKb2)
+        PostionAngle = RadToDeg(Math.Atan2(dKb1, dKb2))
     End Function
 
     'Returns a data-Table with data of the sun & moon, in the pointed instant, for the pointed place
@@ -1029,7 +1029,7 @@ no:
         dReturn.Rows(4)(0) = "אחוז תאורה"
         dReturn.Rows(4)(1) = Format(Light, "##0.0") & "%"
         dReturn.Rows(4)(2) = "זווית קרני הירח"
-        dReturn.Rows(4)(3) = Format(-MoonKerenA, "##0.0")
+        dReturn.Rows(4)(3) = Format(MoonKerenA, "##0.0")
 
         dReturn.Rows.Add()
         dReturn.Rows(5)(0) = "רום השמש"
@@ -1160,7 +1160,7 @@ no:
                 ArcL = ArcCosine(Cosine(Daz) * Cosine(ArcV))
                 tr = (UTmoonset - UTsunset) * 24.0# * 60.0#
                 If Math.Abs(tr) > 1000000 Then tr = 999
-                If Daz < 20 Then
+                If Math.Abs(Daz) < 20 Then
                     Of1 = Daz
                 Else
                     Of1 = 20
