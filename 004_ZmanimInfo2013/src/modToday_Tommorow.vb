@@ -42,7 +42,7 @@ Public Module modToday_Tommorow
 
 	''' <summary>
 	''' This mirrors Is_Candle_Light_Day: weekday 7 is always True and weekday 6 is always False.
-	''' Any other day is True when today itself is "חג".
+	''' Any other day is True when today is "חג" and tomorrow is not.
 	''' </summary>
 	Public Function Is_Motzae_Day(ByVal SelDate As CSS.Civil_Date, ByVal Chool As Boolean, ByVal TimeZone As Single) As Boolean
 		If Not Password_Is_True Then Return False
@@ -52,9 +52,11 @@ Public Module modToday_Tommorow
 		If WD = 6 Then Return False
 
 		Dim HDate As CSS.Hebrew_Date = CivilDateToHebrew_Date(SelDate, TimeZone)
+		Dim HTomorrow As CSS.Hebrew_Date = AddDaysToHebrewDate(HDate, 1)
 		Dim ChagToday As String = Chag(HDate.Year, HDate.Month, HDate.Day, Chool)
+		Dim ChagTomorrow As String = Chag(HTomorrow.Year, HTomorrow.Month, HTomorrow.Day, Chool)
 
-		Return (ChagToday = "חג")
+		Return (ChagToday = "חג" And ChagTomorrow <> "חג")
 	End Function
 
 	''' <summary>
@@ -116,8 +118,8 @@ Public Module modToday_Tommorow
 		Dim DP As Day_Properties_mod_Today_Tommorow
 
 		DP.Tzom = Tzom
-		' Day 1 or 30 of every adjusted month except month 1 counts as Rosh Chodesh.
-		DP.RoshChodesh = (HMonth > 1 And (HDate.Day = 1 Or HDate.Day = 30))
+		' Day 30 of any month, and day 1 of every adjusted month except month 1, counts as Rosh Chodesh.
+		DP.RoshChodesh = ((HMonth > 1 And HDate.Day = 1) Or HDate.Day = 30)
 		DP.RoshChodeshOrTzom = DP.RoshChodesh Or DP.Tzom
 		DP.EveryDay = True
 		DP.Shabbath = (WD = 7)
