@@ -60,7 +60,7 @@ Partial Class FrmEditLocation
         Me.pnlProperties.Controls.Add(Me.TxtLatitude)
         Me.pnlProperties.Location = New System.Drawing.Point(12, 12)
         Me.pnlProperties.Name = "pnlProperties"
-        Me.pnlProperties.Size = New System.Drawing.Size(234, 212)
+        Me.pnlProperties.Size = New System.Drawing.Size(234, 244)
         Me.pnlProperties.TabIndex = 81
         '
         'Label3
@@ -198,7 +198,7 @@ Partial Class FrmEditLocation
         '
         'btnOK
         '
-        Me.btnOK.Location = New System.Drawing.Point(86, 231)
+        Me.btnOK.Location = New System.Drawing.Point(86, 263)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(75, 23)
         Me.btnOK.TabIndex = 82
@@ -209,7 +209,7 @@ Partial Class FrmEditLocation
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(258, 262)
+        Me.ClientSize = New System.Drawing.Size(258, 294)
         Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.pnlProperties)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
