@@ -317,7 +317,7 @@ Public Class ucMonthlyCal_A
             ' Item index i is rewritten to year 5751 + i. This is the same mapping that
             ' conCivilDate and cmbHyear_SelectedIndexChanged use (index = year − 5751).
             Dim jewishyear As Short = 5751
-            For i = 5751 To 6000
+            For i = 5751 To 6001
                 Select Case InterfaceLanguage
                     Case 1
                         cmbHyear.Items(jewishyear - 1 - 5750) = Gim(jewishyear, False)
@@ -658,8 +658,8 @@ Public Class ucMonthlyCal_A
 
         Next Col
 
-        pnlMonth.Left = lbl7.Left
-        pnlMonth.Width = lbl1.Right - lbl7.Left
+        pnlMonth.Left = Math.Min(lbl1.Left, lbl7.Left)
+        pnlMonth.Width = Math.Max(lbl1.Right, lbl7.Right) - pnlMonth.Left
 
         For Col As Int16 = 0 To 6
             Dim lbl As Label
@@ -710,11 +710,11 @@ Public Class ucMonthlyCal_A
         Next Col
 
         Dim JewishYear5764 As Short
-        ' 251 years, 5750 to 6000. The civil list holds the same years less 3760, i.e. 1990 to
-        ' 2240.
+        ' 251 years. The Hebrew list holds 5751 to 6001 (index = year − 5751). The civil list holds
+        ' 5750 to 6000 less 3760, i.e. 1990 to 2240.
         For JewishYear5764 = 5750 To 6000
 
-            Me.cmbHyear.Items.Add(Gim(JewishYear5764, False))
+            Me.cmbHyear.Items.Add(Gim(JewishYear5764 + 1, False))
 
             Me.cmbLyear.Items.Add((JewishYear5764 - 3760).ToString)
         Next
@@ -948,8 +948,9 @@ Public Class ucMonthlyCal_A
     Private Sub cmbLmonth_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbLmonth.SelectedIndexChanged
         If sender.Focused = True Then
             Dim NewCivilDate As Civil_Date = MyCivilDate
-            ' Month = index + 1; day, year and hour are kept.
+            ' Month = index + 1; year and hour are kept, and the day is capped at the month's length.
             NewCivilDate.Month = cmbLmonth.SelectedIndex + 1
+            If NewCivilDate.Day > MonthDays(NewCivilDate.Year, NewCivilDate.Month) Then NewCivilDate.Day = MonthDays(NewCivilDate.Year, NewCivilDate.Month)
 
             RaiseEvent CivilDate_Changed(CivilDateToDate(NewCivilDate), sender.GetType)
         Else
