@@ -146,7 +146,7 @@ Public Class cSettings
                 End Try
             End If
         Catch ex As Exception
-            Clipboard.SetText(ex.StackTrace)
+            System.Diagnostics.Trace.TraceError(ex.ToString)
             Beep()
         End Try
     End Sub
