@@ -338,6 +338,7 @@ Public Class frmCalendar
                 ' with the same year. The inner pass finds the index unchanged, so the grid is
                 ' built twice but no deeper.
                 cmbHyear.SelectedIndex = myYearNum - StartHebYear
+                cmbLyear.SelectedIndex = myYearNum - StartHebYear
             End If
 
             SetCaption(myYearNum, myCalendarType)
@@ -772,6 +773,7 @@ Public Class frmCalendar
 
     End Sub
     Private Sub Shabatot_Click_Sub()
+        If cmbSelGroup.SelectedIndex < 0 Then Exit Sub
         For I As Int16 = 0 To dg1.Rows.Count - 1
 
             ' Column 6 is weekday 7. The colours come from the label, and the ID comes from the
@@ -792,6 +794,7 @@ Public Class frmCalendar
     End Sub
 
     Private Sub Fridays_Click_Sub()
+        If cmbSelGroup.SelectedIndex < 0 Then Exit Sub
         For I As Int16 = 0 To dg1.Rows.Count - 1
             ' Column 5 is weekday 6.
             dg1(5, I).Style.BackColor = lblSelGroupColor.BackColor
@@ -809,6 +812,7 @@ Public Class frmCalendar
 
     End Sub
     Public Sub Sundays_Click_Sub()
+        If cmbSelGroup.SelectedIndex < 0 Then Exit Sub
         For I As Int16 = 0 To dg1.Rows.Count - 1
             ' Column 0 is weekday 1.
             dg1(0, I).Style.BackColor = lblSelGroupColor.BackColor
