@@ -142,7 +142,7 @@ Public Class frmEditDryContact
 
 
             txtName.Text = .Item("Name").ToString
-            ' An unrecognised mode checks no button, so the previous row's mode stays selected.
+            ' An unrecognised mode clears every button, so the previous row's mode is not kept.
             Dim aa = .Item("Mode").ToString()
             If aa = "Flip_Flop" Then
                 rbnFlipPlop.Checked = True
@@ -152,6 +152,11 @@ Public Class frmEditDryContact
                 rbnIfOn.Checked = True
             ElseIf aa = "Ignore" Then
                 rbnIgnore.Checked = True
+            Else
+                rbnFlipPlop.Checked = False
+                rbnIfOff.Checked = False
+                rbnIfOn.Checked = False
+                rbnIgnore.Checked = False
             End If
 
         End With
@@ -270,8 +275,13 @@ Public Class frmEditDryContact
             .Columns("RcIndex").DisplayIndex = 6
 
 
-            .Columns("Response_Time").HeaderText = "זמן תגובה להדלקה"
-            .Columns("Response_Time_2").HeaderText = "זמן תגובה לכיבוי"
+            If InterfaceLanguage = 1 Then
+                .Columns("Response_Time").HeaderText = "זמן תגובה להדלקה"
+                .Columns("Response_Time_2").HeaderText = "זמן תגובה לכיבוי"
+            ElseIf InterfaceLanguage = 0 Then
+                .Columns("Response_Time").HeaderText = "On Response Time"
+                .Columns("Response_Time_2").HeaderText = "Off Response Time"
+            End If
 
             Dim i As Short
             For i = 0 To .ColumnCount - 1
