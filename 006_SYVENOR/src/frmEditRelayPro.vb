@@ -99,12 +99,13 @@ Public Class frmEditRelayPro
 
             myGroupID = value
             ' prRcIndex must be set before this, because GetPackageColor uses it.
-            cmbPackage.Text = myGroupID
             Dim indx As Int16 = DvPackages.Find(myGroupID)
-            ' Find returns -1 when the key is absent, and the combo then falls back to white.
+            ' The combo keeps the package name that the caller or the user put in it. Find returns
+            ' -1 when the key is absent, and the combo then shows the ID on white.
             If indx >= 0 Then
                 cmbPackage.BackColor = GetPackageColor(myRcIndex, myGroupID)
             Else
+                cmbPackage.Text = myGroupID
                 cmbPackage.BackColor = Color.White
             End If
 
