@@ -30,9 +30,9 @@ Module ModChangesFunctions
     Public Function Temp8_5(ByVal TP As PlaceProperties) As BaseTime
 
         If IsChool(TP) Then
-            Temp8_5.Num = -0.833
+            Temp8_5.Num = -8.5
         Else
-            Temp8_5.Num = -0.833
+            Temp8_5.Num = -8.5
         End If
         Temp8_5.Type = "Nightfall 8.5"
         Temp8_5.ConsiderLocationAlt = CheckState.Unchecked
