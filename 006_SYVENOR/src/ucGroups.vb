@@ -233,10 +233,11 @@ Public Class ucGroups
 
     Private Sub DG1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgGroups.CellDoubleClick
         prRowIndex = e.RowIndex
-        ' The edit runs in mode 255, which is neither edit (0) nor add (1). So a cancel never
-        ' deletes the row, and the rules are not renamed.
+        ' The edit runs in edit mode (0), as the Edit button does. So a cancel never deletes the
+        ' row, and a rename is carried over to the rules.
         If SelRowIndex >= 0 And DtGroups(prClassIndex).Rows.Count > 0 And tsbEdit.Enabled Then
-            Edit_Table_Sub(255)
+            Edit_Table_Sub(0)
+            RaiseEvent dtGroups_Changed()
         End If
     End Sub
     Private Sub DG1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgGroups.CellContentClick
@@ -427,12 +428,12 @@ Public Class ucGroups
 
 
                 ' In edit mode a rename is carried over to every rule in DtRules whose GroupName
-                ' held the old name, whatever its GroupClass.
+                ' held the old name within this GroupClass.
                 If Mode = 0 Then 'change group name in rules table
                     With DtRules
                         For i As Int16 = 0 To .Rows.Count - 1
-                            If .Rows(i)("GroupName").ToString = GroupOldName Then
-                                .Rows(i)("GroupName") = frmEditGroupProperties.txtName.Text
+                            If .Rows(i)("GroupName").ToString = GroupOldName And .Rows(i)("GroupClass").ToString = prClassIndex.ToString Then
+                                .Rows(i)("GroupName") = frmEditGroupProperties.txtName.Text.Replace("'", "׳")
                             End If
                         Next
                     End With
@@ -441,7 +442,7 @@ Public Class ucGroups
                 RefreshBinding()
                 Dim N2 As Int16 = DtGroups(prClassIndex).Rows.Count
                 If N2 > 0 Then
-                    prRowIndex = FindRowIndex(.txtName.Text)
+                    prRowIndex = FindRowIndex(.txtName.Text.Replace("'", "׳"))
                 End If
                 frmMain.ucMain1.ucMonthlyCal1.Refresh()
             End If
@@ -650,7 +651,7 @@ Public Class ucGroups
         frmMain.ucMain1.tmrTurnRealTime.Start()
 
         ' The last row can't move down, so it only beeps.
-        If prRowIndex < DtGroups(prClassIndex).Rows.Count - 1 Then
+        If prRowIndex >= 0 AndAlso prRowIndex < DtGroups(prClassIndex).Rows.Count - 1 Then
             With DtGroups(prClassIndex)
                 For c As Int16 = 0 To .Columns.Count - 1
                     Dim obj1 = .Rows(prRowIndex).Item(c)
