@@ -181,7 +181,7 @@ Partial Public Class ucMain
             SetClassView(myClassIndex)
             With ucRules1
                 .prClassIndex = myClassIndex
-                If ucGroups(prClassIndex).prRowIndex > 0 Then
+                If ucGroups(prClassIndex).prRowIndex > -1 Then
 
                     .prGroupName = DtGroups(prClassIndex).Rows(ucGroups(prClassIndex).prRowIndex).Item("Name")
                     .RefreshBinding(.prGroupName, .prRelayIndex, myRcIndex, .prPackgeID, .prClassIndex, False)
@@ -423,9 +423,9 @@ Partial Public Class ucMain
             RealysCount = 32
         End If
         Dim RowCount, RelayesHeight As Short
-        ' Assigning to Short rounds the quotient, e.g. 32 relays gives 4 rows and a panel height
+        ' The quotient is rounded up, e.g. 32 relays gives 4 rows and a panel height
         ' of 4 * 126 + 5 * 2 = 514.
-        RowCount = RealysCount / 8
+        RowCount = Ceiling(RealysCount / 8)
         RelayesHeight = 126
         Me.pnlRelayesStatus.Height = RowCount * RelayesHeight + (RowCount + 1) * edge
         ' The grid is always 4 rows of 8, indexes 0 to 31, so ucRelays1 needs at least 32 entries.
@@ -901,9 +901,7 @@ Partial Public Class ucMain
                 frmMain.SetMeText(InterfaceLanguage)
 
             Catch ex As Exception
-                ' The stack trace replaces whatever was on the clipboard.
-                Clipboard.Clear()
-                Clipboard.SetText(ex.StackTrace)
+                System.Diagnostics.Trace.TraceError(ex.ToString)
             End Try
         End Set
     End Property
