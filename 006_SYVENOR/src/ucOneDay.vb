@@ -242,6 +242,7 @@ Public Class ucOneDay
             Dim bit As New Bitmap(Me.Width, Me.Height)
             Dim gr As Graphics = Graphics.FromImage(bit)
             PaintMe(gr, sHebDay, sDescription, bIsChagOrShabat)
+            gr.Dispose()
             Return bit
         End Get
     End Property
@@ -281,15 +282,23 @@ Public Class ucOneDay
         Dim aa As Single
         Dim JD As Double
 
-        ' This conversion uses whatever nSummer holds on entry. The value for this date is only
-        ' set further down, after this conversion and SelJd.
+        JD = CivilDateToJD(myCivilDate, myPlace.nSummer + myPlace.nTimeZone)
+        ' A conClock of 2 asks for summer time computed from the date and place. Otherwise
+        ' conClock itself is used as the offset in hours.
+        If conClock = 2 Then
+            myPlace.nSummer = AutoSummerTime(JD, myPlace)
+        Else
+            myPlace.nSummer = conClock
+        End If
+        ' The summer offset for this date is set above, before this conversion and SelJd.
         Dim Hd As Hebrew_Date = CivilDateToHebrew_Date(myCivilDate, myPlace.nSummer + myPlace.nTimeZone)
-        ' Only Hebrew and English set sHebDay. Any other language keeps the previous value, or
-        ' Nothing on the first call.
+        ' Hebrew shows the day in letters; every other language shows it in digits.
         Select Case InterfaceLanguage
             Case lHebrew
                 sHebDay = Gim(Hd.Day, False)
             Case lEnglish
+                sHebDay = Hd.Day.ToString
+            Case Else
                 sHebDay = Hd.Day.ToString
         End Select
 
@@ -328,13 +337,6 @@ Public Class ucOneDay
 
         End If
         JD = CivilDateToJD(myCivilDate, myPlace.nSummer + myPlace.nTimeZone)
-        ' A conClock of 2 asks for summer time computed from the date and place. Otherwise
-        ' conClock itself is used as the offset in hours.
-        If conClock = 2 Then
-            myPlace.nSummer = AutoSummerTime(JD, myPlace)
-        Else
-            myPlace.nSummer = conClock
-        End If
         If myPlace.nSummer = 1 Then
             myPlace.nSummer = 1
         End If
@@ -390,10 +392,10 @@ Public Class ucOneDay
         'get the column definitions
         For I = 0 To UBound(ColsNames)
             If I > 0 Then
-                ' A name is compared only with the name just before it; a match gets "A" appended.
-                If ColsNames(I) = ColsNames(I - 1) Then
+                ' A name that is already a column gets "A" appended until it is unique.
+                Do While dt.Columns.Contains(ColsNames(I))
                     ColsNames(I) &= "A"
-                End If
+                Loop
             End If
             Dim type As System.Type = System.Type.GetType("System.String")
             Try
@@ -497,7 +499,9 @@ Public Class ucOneDay
         Dim WidthSizeFont As Single
         Dim FontStyle As FontStyle
         If Bold Then FontStyle = System.Drawing.FontStyle.Bold Else FontStyle = System.Drawing.FontStyle.Regular
-        sz = grObj.MeasureString(Txt, New Font(FontName, MaxFontSize, FontStyle))
+        Using maxFont As New Font(FontName, MaxFontSize, FontStyle)
+            sz = grObj.MeasureString(Txt, maxFont)
+        End Using
         EstFontSize = MaxFontSize * Rect.Height / 60
         WidthSizeFont = 1.4 * MaxFontSize * Rect.Width / 120
         If WidthSizeFont < EstFontSize Then EstFontSize = WidthSizeFont
@@ -541,9 +545,13 @@ Public Class ucOneDay
         ' Text that comes out at 6pt or less is not drawn, unless the control is in max letter
         ' size mode.
         If m_Font.Size > 6 Or myIsMaxLetterSize Then
-            grObj.DrawString(Txt, m_Font, New SolidBrush(SelForeColor), X, Y, sf)
+            Using br As New SolidBrush(SelForeColor)
+                grObj.DrawString(Txt, m_Font, br, X, Y, sf)
+            End Using
 
         End If
+        m_Font.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Function CheckMinMax(ByVal NewFontSize As Single, ByVal MinFontSize As Single, ByVal MaxFontSize As Single) As Single
@@ -620,6 +628,7 @@ Public Class ucOneDay
             Gr.DrawLine(Apen, RV, 0, RV, MyHeight)
             RV = colf.X
             Gr.DrawLine(Apen, RV, 0, RV, MyHeight)
+            Apen.Dispose()
         End If
         ' Out-of-month cells still get their background and divider lines, but no text.
         If conOutOfMonth = True Then Exit Sub
