@@ -119,9 +119,9 @@ Public Class ucRelayProperties
             Return myIcon_index
         End Get
         Set(ByVal value As Integer)
-            ' myIcon_index starts at 0 while the designer shows image 2, so setting 0 first leaves
-            ' lblIcon on image 2.
-            If myIcon_index <> value Then
+            ' myIcon_index starts at 0 while the designer shows image 2, so lblIcon's own index
+            ' is compared as well.
+            If myIcon_index <> value OrElse lblIcon.ImageIndex <> value Then
                 myIcon_index = value
                 lblIcon.ImageIndex = value
             End If
