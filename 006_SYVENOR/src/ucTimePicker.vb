@@ -16,6 +16,7 @@ Public Class ucTimePicker
             ' Whole days are dropped so stepping past midnight wraps, e.g. 23:59:59 plus one
             ' second gives 1.00:00:00, shown as 00:00:00.
             If myTime.Days > 0 Then myTime = myTime.Add(New TimeSpan(-(myTime.Days), 0, 0, 0))
+            If myTime < TimeSpan.Zero Then myTime = myTime.Add(New TimeSpan(-(myTime.Days) + 1, 0, 0, 0))
             txtHours.Text = Format(myTime.Hours, "00")
             txtMinutes.Text = Format(myTime.Minutes, "00")
             txtSeconds.Text = Format(myTime.Seconds, "00")
@@ -29,9 +30,12 @@ Public Class ucTimePicker
         setFonts(sender)
     End Sub
 
+    Private Shared ReadOnly regFont As New Font("Arial", 11, FontStyle.Regular)
+    Private Shared ReadOnly boldFont As New Font("Arial", 11, FontStyle.Bold)
+
     Sub setFonts(ByVal sender As Object)
-        Dim reg As New Font("Arial", 11, FontStyle.Regular)
-        Dim Bold As New Font("Arial", 11, FontStyle.Bold)
+        Dim reg As Font = regFont
+        Dim Bold As Font = boldFont
         txtHours.Font = reg
         txtMinutes.Font = reg
         txtSeconds.Font = reg
