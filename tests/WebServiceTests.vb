@@ -34,12 +34,12 @@ Public Class WebServiceTests
     End Sub
 
     <Fact>
-    Public Sub Garlevik_WrongPasswordOrMissingFile_GiveTheServiceErrorText()
+    Public Sub Garlevik_WrongPasswordOrMissingFile_ThrowTheServiceError_AndListNoNames()
         Dim ws As New cWsGarlevik.cWsGarlevik
-        Assert.Equal("Wrong user name or password", ws.ReadText("Client1_RelaysProperties.txt", User, "wrong"))
-        Assert.Equal("Wrong user name or password", ws.uploadText("x.txt", "x", "nobody", Key))
-        Assert.Equal({"Wrong user name or password"}, ws.GetNamesList(User, "wrong"))
-        Assert.Equal("File not found: missing.txt", ws.ReadText("missing.txt", User, Key))
+        Assert.Equal("Wrong user name or password", Assert.ThrowsAny(Of Exception)(Function() ws.ReadText("Client1_RelaysProperties.txt", User, "wrong")).Message)
+        Assert.Equal("Wrong user name or password", Assert.ThrowsAny(Of Exception)(Function() ws.uploadText("x.txt", "x", "nobody", Key)).Message)
+        Assert.Empty(ws.GetNamesList(User, "wrong"))
+        Assert.Equal("File not found: missing.txt", Assert.ThrowsAny(Of Exception)(Function() ws.ReadText("missing.txt", User, Key)).Message)
     End Sub
 
     Private Shared Function M(o As Object, name As String) As Object

@@ -9,7 +9,7 @@ Public Class cWsGarlevik
         Try
             uploadText = wsGarlevik1.UpdateTextFile_UN_a_PASS(Filename, str, username, pss)
         Catch ex As Exception
-            uploadText = ex.Message
+            Throw
         End Try
 
     End Function
@@ -17,7 +17,7 @@ Public Class cWsGarlevik
         Try
             ReadText = wsGarlevik1.ReadTextFile_UN_a_PASS(Filename, username, pss)
         Catch ex As Exception
-            ReadText = ex.Message
+            Throw
         End Try
     End Function
     Public Function GetFileDate(dirName As String, Pass As String, Filename As String) As Date
@@ -41,7 +41,7 @@ Public Class cWsGarlevik
         Try
             Return wsGarlevik1.GetFileListInDir(dirName, Pass)
         Catch ex As Exception
-            Return (ex.Message)
+            Throw
         End Try
     End Function
     Public Function GetNamesList(dirName As String, Pass As String) As String()
@@ -51,7 +51,7 @@ Public Class cWsGarlevik
             Dim Dyn2 As String() = {"None"}
 
             If Dyn1.Length > 0 Then
-                ReDim Dyn2(Dyn1.Length / 2 - 1)
+                ReDim Dyn2((Dyn1.Length + 1) \ 2 - 1)
                 Dim i As Int16
 
                 For i = 0 To Dyn1.Length - 1 Step 2
@@ -61,7 +61,8 @@ Public Class cWsGarlevik
             End If
             Return Dyn2
         Catch ex As Exception
-            Return {ex.Message}
+            ' The options dialog lists these names when it opens, so a failed call gives no names.
+            Return {}
         End Try
     End Function
 
