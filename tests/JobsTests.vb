@@ -58,7 +58,7 @@ Public Class JobsTests
     End Function
 
     ''' <summary>A new package (the packages editor's Add) given to relays 3 and 5 in the relay editor.</summary>
-    Private Shared Function OpenWithPackage() As frmMain
+    Private Shared Function OpenWithPackage(shown As List(Of String)) As frmMain
         Dim frm = SyvenorStartTests.Open(True)
         Drive(Sub() Click(frm, "tsbPackages"), Sub(f) Click(f, "tsbAdd"), Sub(f) Click(f, "btnOK"))
         For Each i In {3, 5}
@@ -66,6 +66,7 @@ Public Class JobsTests
                   Sub(f)
                       CType(M(f, "chkHasPackage"), CheckBox).Checked = True
                       UserSets(f, "cmbPackage", "חדש")
+                      shown.Add(CType(M(f, "cmbPackage"), ComboBox).Text)
                       Click(f, "btnOK")
                   End Sub)
         Next
@@ -74,7 +75,8 @@ Public Class JobsTests
 
     <Fact>
     Public Sub RelayTiles_ForceAndSelect_HighlightTheRelaysOfThePackage()
-        Dim frm = OpenWithPackage()
+        Dim shown As New List(Of String), frm = OpenWithPackage(shown)
+        Assert.Equal({"חדש", "חדש"}, shown)        ' the editor shows the chosen package by its name
         Dim tiles As ucRelayProperties() = M(M(frm, "ucMain1"), "ucRelays1")
         Press(M(tiles(3), "pnlOn"), MouseButtons.Left)
         Press(M(tiles(3), "lblName"), MouseButtons.Left)
@@ -133,6 +135,33 @@ Public Class JobsTests
         groups.prRowIndex = 0
         Click(groups, "tsbFindTable")
         Assert.Equal(1, groups.prRowIndex)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Groups_RenameByDoubleClickReachesTheEvents_DownWithNothingSelectedAfterADelete()
+        Dim uc As ucMain = Nothing, frm = OpenEditing(uc)
+        Dim groups = uc.ucGroups(0)
+        Dim add = Sub(name As String) Drive(Sub() Click(groups, "tsbAddGroup"), Sub(f)
+                                                                                     CType(M(f, "txtName"), TextBox).Text = name
+                                                                                     Click(f, "btnOK")
+                                                                                 End Sub)
+        groups.prRowIndex = 0
+        add("Work")
+        AddEvent(uc, "A")
+        Drive(Sub() Run(groups, "DG1_CellDoubleClick", M(groups, "dgGroups"), New DataGridViewCellEventArgs(0, 0)),
+              Sub(f)
+                  CType(M(f, "txtName"), TextBox).Text = "Home"
+                  Click(f, "btnOK")
+              End Sub)
+        Assert.Equal("Home", CType(Run("modRules", "DtRules"), DataTable).Rows(0)("GroupName"))
+        groups.prRowIndex = 0
+        Click(groups, "tsbDown")
+        add("Job")
+        Drive(Sub() Click(groups, "tsbDeleteGroup"))
+        Assert.Equal({"Default", "Home"}, CType(Run("modGroups", "DtGroups"), DataTable())(0).Rows.Cast(Of DataRow).Select(Function(r) r("Name")))
+        Assert.Equal(-1, groups.prRowIndex)
+        Click(groups, "tsbDown")                  ' with nothing selected it only beeps
         frm.Close()
     End Sub
 

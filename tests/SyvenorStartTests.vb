@@ -101,6 +101,18 @@ Public Class SyvenorStartTests
     End Sub
 
     <Fact>
+    Public Sub MainForm_WithTwentyRelays_ShowsTheThirdRowOfTiles()
+        Open(True).Close()
+        Dim setting = Path.Combine(ExeDir, "Setting.txt")
+        File.WriteAllText(setting, File.ReadAllText(setting).Replace("RealysCount~Integer~16", "RealysCount~Integer~20"))
+        Dim frm = Open(False)
+        Dim tiles As SYVENOR.ucRelayProperties() = M(M(frm, "ucMain1"), "ucRelays1")
+        Assert.Equal(20, tiles.Count(Function(t) t.Visible))
+        Assert.InRange(tiles(16).Bottom, 1, tiles(16).Parent.Height)
+        frm.Close()
+    End Sub
+
+    <Fact>
     Public Sub ChangesThroughUcMain_AreSavedOnClose_AndThereAfterANewLoad()
         Dim frm = Open(True)
         Dim uc As SYVENOR.ucMain = M(frm, "ucMain1")
