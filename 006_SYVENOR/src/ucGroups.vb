@@ -279,8 +279,8 @@ Public Class ucGroups
                 Prompt = MsgBox("הקבוצה הנבחרת תמחק!", MsgBoxStyle.YesNo + MsgBoxStyle.MsgBoxRight + MsgBoxStyle.MsgBoxRtlReading, .Rows(SelRowIndex)("Name"))
             End If
         End With
-        ' 6 is the Yes result of MsgBox. Any other answer leaves everything untouched.
-        If Prompt <> 6 Then Exit Sub
+        ' Any answer but Yes leaves everything untouched.
+        If Prompt <> MsgBoxResult.Yes Then Exit Sub
 
         Try
             ''delete all rules of this group
