@@ -70,7 +70,7 @@ Partial Class frmOptions
         Me.rbnKindSerialPort = New System.Windows.Forms.RadioButton()
         Me.chkInput = New System.Windows.Forms.CheckBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.cmbRelaybraroTixlerCount = New System.Windows.Forms.ComboBox()
+        Me.cmbRelaysControllerCount = New System.Windows.Forms.ComboBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.cmbDigitalInputCount = New System.Windows.Forms.ComboBox()
         Me.btnTeamViewer = New System.Windows.Forms.Button()
@@ -533,7 +533,7 @@ Partial Class frmOptions
         Me.tpOthers.Controls.Add(Me.rbnKindSerialPort)
         Me.tpOthers.Controls.Add(Me.chkInput)
         Me.tpOthers.Controls.Add(Me.Label2)
-        Me.tpOthers.Controls.Add(Me.cmbRelaybraroTixlerCount)
+        Me.tpOthers.Controls.Add(Me.cmbRelaysControllerCount)
         Me.tpOthers.Controls.Add(Me.Label1)
         Me.tpOthers.Controls.Add(Me.cmbDigitalInputCount)
         Me.tpOthers.Controls.Add(Me.btnTeamViewer)
@@ -755,17 +755,17 @@ Partial Class frmOptions
         Me.Label2.Text = "RC Count"
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'cmbRelaybraroTixlerCount
+        'cmbRelaysControllerCount
         '
-        Me.cmbRelaybraroTixlerCount.BackColor = System.Drawing.Color.FromArgb(CType(CType(216, Byte), Integer), CType(CType(231, Byte), Integer), CType(CType(242, Byte), Integer))
-        Me.cmbRelaybraroTixlerCount.Enabled = False
-        Me.cmbRelaybraroTixlerCount.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(204, Byte), Integer))
-        Me.cmbRelaybraroTixlerCount.FormattingEnabled = True
-        Me.cmbRelaybraroTixlerCount.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8"})
-        Me.cmbRelaybraroTixlerCount.Location = New System.Drawing.Point(19, 91)
-        Me.cmbRelaybraroTixlerCount.Name = "cmbRelaybraroTixlerCount"
-        Me.cmbRelaybraroTixlerCount.Size = New System.Drawing.Size(206, 21)
-        Me.cmbRelaybraroTixlerCount.TabIndex = 207
+        Me.cmbRelaysControllerCount.BackColor = System.Drawing.Color.FromArgb(CType(CType(216, Byte), Integer), CType(CType(231, Byte), Integer), CType(CType(242, Byte), Integer))
+        Me.cmbRelaysControllerCount.Enabled = False
+        Me.cmbRelaysControllerCount.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(51, Byte), Integer), CType(CType(204, Byte), Integer))
+        Me.cmbRelaysControllerCount.FormattingEnabled = True
+        Me.cmbRelaysControllerCount.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8"})
+        Me.cmbRelaysControllerCount.Location = New System.Drawing.Point(19, 91)
+        Me.cmbRelaysControllerCount.Name = "cmbRelaysControllerCount"
+        Me.cmbRelaysControllerCount.Size = New System.Drawing.Size(206, 21)
+        Me.cmbRelaysControllerCount.TabIndex = 207
         '
         'Label1
         '
@@ -1372,7 +1372,7 @@ Partial Class frmOptions
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents cmbDigitalInputCount As System.Windows.Forms.ComboBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents cmbRelaybraroTixlerCount As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbRelaysControllerCount As System.Windows.Forms.ComboBox
     Friend WithEvents chkInput As System.Windows.Forms.CheckBox
     Friend WithEvents rbnKindAdam As System.Windows.Forms.RadioButton
     Friend WithEvents rbnKindSerialPort As System.Windows.Forms.RadioButton

@@ -176,7 +176,7 @@ Public Class frmOptions
             chkUsbDevices.Checked = .Chk_USB_Devices
             chkTCPDevices.Checked = .Chk_TCP_Devices
             chkRelays_Linkage.Checked = .Relays_Linkage
-            cmbRelaybraroTixlerCount.SelectedIndex = .RelaysControllerCount - 1
+            cmbRelaysControllerCount.SelectedIndex = .RelaysControllerCount - 1
             cmbDigitalInputCount.Text = .DigitalInputCount
             chkShowSimulationButton.Checked = .ShowSimulation
             chkSendMails.Checked = .SendMails
@@ -425,9 +425,9 @@ Public Class frmOptions
     Private Sub tpOthers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tpOthers.Click
 
     End Sub
-    Private Sub cmbRelaybraroTixlerCount_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbRelaybraroTixlerCount.SelectedIndexChanged
-        If Me.cmbRelaybraroTixlerCount.Focused = True Then
-            pSettings.RelaysControllerCount = cmbRelaybraroTixlerCount.SelectedIndex + 1
+    Private Sub cmbRelaysControllerCount_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbRelaysControllerCount.SelectedIndexChanged
+        If Me.cmbRelaysControllerCount.Focused = True Then
+            pSettings.RelaysControllerCount = cmbRelaysControllerCount.SelectedIndex + 1
             SetRowsCount(pSettings.RelaysControllerCount)
 
         End If
