@@ -401,12 +401,12 @@ MoRehok:
     End Sub
 
     Public Function Molad(ByVal ET As Double, ByVal Mode As String) As Double
-        Static dddmo, ddtymo As Double
-        Static ddmodemo As String
+        Static LastET, LastMolad As Double
+        Static LastMode As String
         Dim Excess As Short
-        Dim Dazard, dKT, dKL04, dKMp, dKMm, dKd, DazardMinus As Double
+        Dim SunLongitude, dKT, dKL04, dKMp, dKMm, dKd, LongitudeDiff As Double
 
-        If ET = dddmo And Mode = ddmodemo Then Return ddtymo '---Like the last time
+        If ET = LastET And Mode = LastMode Then Return LastMolad '---Like the last time
 
         dKT = ET
         If Mode = "Nigud" Then
@@ -416,25 +416,25 @@ MoRehok:
         End If
 
         For I As Short = 1 To 20
-            Dazard = SunLong(dKT)
+            SunLongitude = SunLong(dKT)
             dKL04 = MoonLongitude(dKT)
-            DazardMinus = Fnw360(dKL04 - Excess - Dazard)
-            If I >= 2 And DazardMinus > 180 Then DazardMinus -= 360
-            If DazardMinus > 300 Then
+            LongitudeDiff = Fnw360(dKL04 - Excess - SunLongitude)
+            If I >= 2 And LongitudeDiff > 180 Then LongitudeDiff -= 360
+            If LongitudeDiff > 300 Then
                 dKT -= 28.0#
                 Continue For
             End If
-            dKMp = Fnw360(SunLong(dKT + 0.000001) - Dazard)
+            dKMp = Fnw360(SunLong(dKT + 0.000001) - SunLongitude)
             dKMm = Fnw360(MoonLongitude(dKT + 0.000001) - dKL04)
             dKd = (dKMm - dKMp) / 0.000001
-            dKT -= DazardMinus / dKd
-            If Math.Abs(DazardMinus) < 0.00007 Then Exit For
+            dKT -= LongitudeDiff / dKd
+            If Math.Abs(LongitudeDiff) < 0.00007 Then Exit For
         Next
 
         Molad = dKT
-        ddtymo = dKT
-        dddmo = ET
-        ddmodemo = Mode
+        LastMolad = dKT
+        LastET = ET
+        LastMode = Mode
     End Function
 
     Public Sub MoonAndSunData(ByVal ET As Double, ByRef MoonLongitude0 As Double, ByRef MoonLatitude0 As Double, ByRef MoonRightAscension0 As Double, ByRef MoonDeclination0 As Double, ByRef MoonAzimuth As Double, ByRef UTsunsetGeo As Double, ByRef UTsunriseGeo As Double, ByRef ArcV As Double, ByRef Daz As Double, ByRef ArcL As Double, ByRef LAGs As Double, ByRef MoonKerenA As Double, ByRef EclipHorizon As Double, ByRef RealMolad As Double, ByRef UTmoonset As Double, ByRef UTsunset As Double, ByRef UTsunrise As Double, ByRef UTmoonrise As Double, ByRef UTvision As Double, ByRef KR As Double, ByRef L1 As Double, ByRef Light As Single, ByRef IndianTest As String, ByRef sSight As String, ByRef GeoMoonAltitude As Double, ByRef MoonParallax1 As Double, ByRef MoonRefraction As Double, ByRef MoonAltitude As Double, ByRef SunProperties As CSS.StarData, ByVal TP As CSS.PlaceProperties) '	is VERY important to calculate the data for the ZMANIM
