@@ -322,7 +322,7 @@ Partial Public Module ModHebDate
 
     Public Function MoladString(ByVal Hy As Short, ByVal Hm As Short,
                                 ByVal MyLanguage As Byte, Optional ByVal ucDaily As Boolean = False) As String
-        Dim Kac As Short '' Krogel God
+        Dim MinutesMol As Short
         Dim Mol As Short
         Dim DayMol As Short
         Dim HoursMol As Short
@@ -330,9 +330,9 @@ Partial Public Module ModHebDate
         Dim DaysF1 As Double
         Dim lc_Hour As Short
         MoladLuah(Hy, Hm, DayMol, HoursMol, HelekMol, DaysF1)
-        ' 18 parts make a minute (1080 / 60). HelekMol=793 gives Kac=44 minutes and Mol=1 part.
-        Kac = CShort(Int(HelekMol / 18))
-        Mol = CShort(HelekMol - (Kac * 18))
+        ' 18 parts make a minute (1080 / 60). HelekMol=793 gives MinutesMol=44 and Mol=1 part.
+        MinutesMol = CShort(Int(HelekMol / 18))
+        Mol = CShort(HelekMol - (MinutesMol * 18))
         lc_Hour = HoursMol
         ' Moves the hour back by 6 for clock display: HoursMol 5 gives 23, HoursMol 14 gives 8.
         If HoursMol <= 6 Then
@@ -362,7 +362,7 @@ Partial Public Module ModHebDate
             ' rolls over and shows as 0:mm.
             OutputTime = New Date(2000, 1, 1)
             OutputTime = OutputTime.AddHours(lc_Hour)
-            OutputTime = OutputTime.AddMinutes(Kac)
+            OutputTime = OutputTime.AddMinutes(MinutesMol)
             TempString &= Format(OutputTime, " H:mm")
             TempString &= "  " & Mol & " חלק'"
         Else
@@ -376,7 +376,7 @@ Partial Public Module ModHebDate
             End Select
             OutputTime = New Date(2000, 1, 1)
             OutputTime = OutputTime.AddHours(lc_Hour)
-            OutputTime = OutputTime.AddMinutes(Kac)
+            OutputTime = OutputTime.AddMinutes(MinutesMol)
             Select Case MyLanguage
                 Case eData_Lang.eEnglish, eData_Lang.eMincha
                     TempString &= vbCrLf & "בשעה" & Format(OutputTime, " H:mm") & " "
