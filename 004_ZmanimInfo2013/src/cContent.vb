@@ -879,7 +879,7 @@ Public Class cContent
         ' weekday and Hebrew date.
         Dim ChoolInclude As Boolean, HD As Hebrew_Date, ActReadDifName As String,
             Hyear As Int16, Hmonth As Int16, Hday As Int16, Hhr As Single, JD As Double, JD1 As Double, dow As Int16, i As Int16, dt As DataTable, nt As String,
-            d As Int16, r1 As Int16, r2 As Int16, j As Int16, j1 As Int32, m As Int16, HebDate As Hebrew_Date, adp As String, aryt() As String
+            d As Int16, r1 As Int16, r2 As Int16, j As Int16, j1 As Int32, m As Int16, HebDate As Hebrew_Date, adp As String, ZmanCaptions() As String
         If Password <> 2 ^ 53 Then Exit Function
         dt = New DataTable
         NJDTHD(NJD, TP.nTimeZone, TP.nSummer, Hyear, Hmonth, Hday, Hhr)
@@ -924,10 +924,10 @@ Public Class cContent
             ' Following line summer change time (if זמן הקיץ האוטומטי). 
             CalculateZmanim(JD, dtZmanim, TP, dtLocations, -1)
             ' Copy the durations to the table
-            aryt = DataColumnCaption(dtZmanim, TP, TextLanguage, dtLocations, JD, dt.Rows.Count, False)
-            ' aryt has exactly dt.Rows.Count entries, one per displayed zman.
+            ZmanCaptions = DataColumnCaption(dtZmanim, TP, TextLanguage, dtLocations, JD, dt.Rows.Count, False)
+            ' ZmanCaptions has exactly dt.Rows.Count entries, one per displayed zman.
             For r1 = 0 To dt.Rows.Count - 1
-                dt.Rows(r1).Item(d) = aryt(r1)
+                dt.Rows(r1).Item(d) = ZmanCaptions(r1)
             Next
         Next
         Return dt
