@@ -150,7 +150,7 @@ Partial Public Module ModHebDate
     Public Function Parasha(ByVal MyHebDate As Hebrew_Date, ByVal Chool As Boolean, Optional ByVal Temani As Boolean = False) As String
         ' This function takes into account the 14 kinds of Parasha, and it returns one of them !!!
 
-        Dim CookSgm As Boolean = True, ParashaName As String = ""
+        Dim ParashaName As String = ""
 
         ' Without the password the marker "P-P" is returned instead of a Parasha name.
         If Not modFriendVariables.Password_Is_True Then Return ("P-P")
@@ -164,7 +164,7 @@ Partial Public Module ModHebDate
         Dim ColName As String = YearSimanString(MyHebDate.Year)
         ' The column is the year Siman plus " פשוטה" for a regular year or " מעוברת" for a leap
         ' year. For example, Siman "בחה" in a leap year gives "בחה מעוברת".
-        If Not IsLeap(MyHebDate.Year) Then ColName = ColName & " פשוטה" Else If IsLeap(MyHebDate.Year) = CookSgm Then ColName = ColName & " מעוברת"
+        If Not IsLeap(MyHebDate.Year) Then ColName = ColName & " פשוטה" Else If IsLeap(MyHebDate.Year) Then ColName = ColName & " מעוברת"
         ' The row is the Shabat's order in the year, counted from Rosh Hashana.
         ParashaName = Parashot_14_Kinds.Rows(DayOrderInYear).Item(ColName)
         ' Check also the Temani List
@@ -176,7 +176,7 @@ Partial Public Module ModHebDate
             Select Case IsLeap(MyHebDate.Year)
                 Case False
                     ChangeNames = True
-                Case CookSgm
+                Case True
                     Dim Siman As String = YearSimanString(MyHebDate.Year)
                     Select Case Siman
                         Case "זשה", "זחג", "בחה"
@@ -219,7 +219,6 @@ Partial Public Module ModHebDate
     Public Function SpecialHaftaraOrMaftir(ByVal MyHebDate As Hebrew_Date, ByVal Chool As Boolean, _
                                             ByVal HaftaraOrMaftir As String) As String
         ' This function does not take into account the Minhag.
-        Dim CookSgm As Boolean = True
         If Parashot_Spec_Haft_Maf Is Nothing Then Parashot_Spec_Haft_Maf = ModFiles.ConvertTextToDataTable(My.Resources.res_Fixed_Texts_Dll.Parashot_14_Kinds1)
         Dim DayOrderInYear As Short
         ' Get the number of the Shabat (Parasha )in the Hebrew year (counting from Rosh Hashana)
@@ -227,7 +226,7 @@ Partial Public Module ModHebDate
         ' Get the year Siman in Hebrew letters
         Dim ColName As String = YearSimanString(MyHebDate.Year)
         ' Same column naming as in Parasha.
-        If Not IsLeap(MyHebDate.Year) Then ColName = ColName & " פשוטה" Else If IsLeap(MyHebDate.Year) = CookSgm Then ColName = ColName & " מעוברת"
+        If Not IsLeap(MyHebDate.Year) Then ColName = ColName & " פשוטה" Else If IsLeap(MyHebDate.Year) Then ColName = ColName & " מעוברת"
         ' The column is e.g. "בחה פשוטה הפטרה". An empty cell returns "", which callers treat as
         ' no special reading.
         Return (Parashot_Spec_Haft_Maf.Rows(DayOrderInYear).Item(ColName & " " & HaftaraOrMaftir).ToString.Trim)
