@@ -102,8 +102,8 @@ Public Class frmOptions
 
 
         Me.pnlLocation.Controls.Add(Me.ucLoaction1)
-        Dim x As Single = CSng(CDbl((Me.pnlLocation.Width - Me.ucLoaction1.Width)) / 2)
-        Dim y As Single = CSng(CDbl((Me.pnlLocation.Height - Me.ucLoaction1.Height)) / 2)
+        Dim x As Single = CSng((Me.pnlLocation.Width - Me.ucLoaction1.Width) / 2)
+        Dim y As Single = CSng((Me.pnlLocation.Height - Me.ucLoaction1.Height) / 2)
         Me.ucLoaction1.Location = New Point(x, y)
         Me.ucLoaction1.lstEngLocationsNames.Text = frmMain.prLocation.EngName
 
