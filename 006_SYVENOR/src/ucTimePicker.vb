@@ -34,15 +34,13 @@ Public Class ucTimePicker
     Private Shared ReadOnly boldFont As New Font("Arial", 11, FontStyle.Bold)
 
     Sub setFonts(ByVal sender As Object)
-        Dim reg As Font = regFont
-        Dim Bold As Font = boldFont
-        txtHours.Font = reg
-        txtMinutes.Font = reg
-        txtSeconds.Font = reg
-        Label1.Font = reg
-        Label2.Font = reg
+        txtHours.Font = regFont
+        txtMinutes.Font = regFont
+        txtSeconds.Font = regFont
+        Label1.Font = regFont
+        Label2.Font = regFont
         ' Nothing leaves every field regular.
-        If Not sender Is Nothing Then sender.Font = Bold
+        If Not sender Is Nothing Then sender.Font = boldFont
     End Sub
     Private Sub btn_MouseDown(ByVal btn As Button, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlus.MouseDown, btnMinus.MouseDown
     End Sub
