@@ -296,8 +296,6 @@ Public Class ucOneDay
         Select Case InterfaceLanguage
             Case lHebrew
                 sHebDay = Gim(Hd.Day, False)
-            Case lEnglish
-                sHebDay = Hd.Day.ToString
             Case Else
                 sHebDay = Hd.Day.ToString
         End Select
