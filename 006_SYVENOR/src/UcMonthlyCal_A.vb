@@ -950,7 +950,7 @@ Public Class ucMonthlyCal_A
             Dim NewCivilDate As Civil_Date = MyCivilDate
             ' Month = index + 1; year and hour are kept, and the day is capped at the month's length.
             NewCivilDate.Month = cmbLmonth.SelectedIndex + 1
-            If NewCivilDate.Day > MonthDays(NewCivilDate.Year, NewCivilDate.Month) Then NewCivilDate.Day = MonthDays(NewCivilDate.Year, NewCivilDate.Month)
+            NewCivilDate.Day = Math.Min(NewCivilDate.Day, MonthDays(NewCivilDate.Year, NewCivilDate.Month))
 
             RaiseEvent CivilDate_Changed(CivilDateToDate(NewCivilDate), sender.GetType)
         Else
