@@ -193,8 +193,13 @@ Public Class JobsTests
         Dim frm = SyvenorStartTests.Open(True)
         Dim tiles As ucRelayProperties() = M(M(frm, "ucMain1"), "ucRelays1")
         Try
-            Drive(Sub() Click(frm, "tsbOptions"),
+            Dim texts = SyvenorStartTests.Drive(Sub() Click(frm, "tsbOptions"),
                   Sub(f) CType(M(f, "rbnOther"), RadioButton).Checked = True,
+                  Sub(f)
+                      ' Neither the remote-support program nor the brochure is beside the exe.
+                      Run(f, "btnTeamViewer_Click", f, EventArgs.Empty)
+                      Run(f, "btnProspect_Click", f, EventArgs.Empty)
+                  End Sub,
                   Sub(f)
                       CType(M(f, "txtPass"), TextBox).Text = "sctz" & Now.Minute.ToString("00")
                       Click(f, "btnChkPass")
@@ -202,6 +207,7 @@ Public Class JobsTests
                       UserSets(f, "cmbDigitalInputCount", "04")
                       Click(f, "BtnOK")
                   End Sub)
+            Assert.Equal(2, texts.Count)
             Assert.False(CType(M(frm, "tsbEdit"), ToolStripButton).Enabled)
             Assert.False(tiles(0).prEditingRights)
             Dim contacts As Object(,) = Run("modDryContact", "cDryContact1")

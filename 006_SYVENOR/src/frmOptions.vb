@@ -378,7 +378,7 @@ Public Class frmOptions
             teamViewer.StartInfo.FileName = MainPath & "TeamViewerQS_he.exe"
             teamViewer.Start()
         Catch ex As Exception
-            teamViewer.Kill()
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub BtnOK_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles BtnOK.MouseUp
@@ -393,7 +393,7 @@ Public Class frmOptions
             CleverSign.StartInfo.FileName = MainPath & "CleverSign.pdf"
             CleverSign.Start()
         Catch ex As Exception
-            CleverSign.Kill()
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub btnCleverSignWebSite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCleverSignWebSite.Click, PictureBox1.Click
