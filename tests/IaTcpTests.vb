@@ -38,7 +38,7 @@ Public Class IaTcpTests
     <Fact>
     Public Sub DefIADevDoDevDATA_SetsTheOutputs()
         Dim d = Driver()
-        Assert.StartsWith("|A05C", d.DefIADevDoDevDATA("A05C"))
+        Assert.Equal("|A05C", d.DefIADevDoDevDATA("A05C"))
         Assert.Equal("A05C", d.GetIADevDoDevDATA())
     End Sub
 

@@ -84,6 +84,7 @@ Public Class IAWebDriver
 
         Dim sBRes As Boolean
         Dim rBRes As Boolean
+        Dim ReadCount As Integer
 
 
         Try
@@ -114,6 +115,7 @@ Public Class IAWebDriver
                 ' is all that gets decoded.
                 Dim srAR As IAsyncResult = ServerStream.BeginRead(ReceivedBytes, 0, ReceivedBytes.Length, Nothing, Nothing)
                 rBRes = srAR.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(initTimeout))
+                If rBRes Then ReadCount = ServerStream.EndRead(srAR)
             Else
                 rBRes = False
             End If
@@ -125,9 +127,8 @@ Public Class IAWebDriver
                 Exit Function
 
             End If
-            ' The whole buffer is decoded, so the text carries zero characters after the reply.
-            ' Callers cut it at the first carriage return.
-            ReceivedData = System.Text.Encoding.ASCII.GetString(ReceivedBytes)
+            ' Only the bytes read are decoded. Callers cut the reply at its first carriage return.
+            ReceivedData = System.Text.Encoding.ASCII.GetString(ReceivedBytes, 0, ReadCount)
 
         Catch ex1 As Exception
             ' Exception text is returned as it is, without the "IA Err" prefix that callers test
