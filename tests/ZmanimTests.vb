@@ -36,6 +36,10 @@ Public Class ZmanimTests
         ModFiles.SaveSimpleDataTable_Old(f, dt) : ModFiles.OpenSimpleDataTable_Old(f, back)
         Assert.Contains(vbTab & "Line 1$$Line 2" & vbCrLf, File.ReadAllText(f)) : Assert.Contains(vbTab & "^^" & vbCrLf, File.ReadAllText(f))
         check()
+        Dim arr(,) As String = Nothing, failed As Boolean
+        File.WriteAllText(f, "one line")
+        ModFiles.ReadDataFileTabDelimited(f, arr, failed)
+        Assert.True(failed)
     End Sub
 
     <Fact>

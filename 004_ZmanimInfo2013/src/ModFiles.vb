@@ -1092,7 +1092,7 @@ Public Module ModFiles
         DT = ConvertTextToDataTable(AllStr)
     End Sub
 
-    Public Sub ReadDataFileTabDelimited(ByVal FileName As String, ByRef DataArr(,) As String, ByVal ErrorCase As Boolean)
+    Public Sub ReadDataFileTabDelimited(ByVal FileName As String, ByRef DataArr(,) As String, ByRef ErrorCase As Boolean)
 
         ' The array is 36 by 15 (0..35, 0..14). Row 0 stays unused; rows 1 to 30 are filled.
         ReDim DataArr(35, 14)
