@@ -464,6 +464,9 @@ MoRehok:
         UTsunset = Set_Rise_JD(ET2, TP, "Sun", -0.833!, "Setting", "Nearest")
         dZ2 = 0.7275 * MoonParallax(ET, TP) - 0.5667
         UTmoonset = Set_Rise_JD(ET2, TP, "Moon", CSng(dZ2), "Setting", "Nearest")
+        ' Sunrise & Moonrise
+        UTsunrise = Set_Rise_JD(ET2, TP, "Sun", -0.833!, "Rising", "Nearest")
+        UTmoonrise = Set_Rise_JD(ET2, TP, "Moon", CSng(dZ2), "Rising", "Nearest")
         dKT1 = (UTmoonset - UTsunset) * 24# * 60#
         If dKT1 < 120 And dKT1 > 0 Then
             UTvision = UTsunset + (UTmoonset - UTsunset) * 4.0# / 9.0#
