@@ -15,9 +15,9 @@ Public Class JobsTests
         Return SyvenorStartTests.Run(o, name, args)
     End Function
 
-    Private Shared Sub Drive(open As Action, ParamArray steps() As Action(Of Form))
-        SyvenorStartTests.Drive(open, steps)
-    End Sub
+    Private Shared Function Drive(open As Action, ParamArray steps() As Action(Of Form)) As List(Of String)
+        Return SyvenorStartTests.Drive(open, steps)
+    End Function
 
     Private Shared Sub Click(o As Object, name As String)
         Dim c = M(o, name)
@@ -193,7 +193,7 @@ Public Class JobsTests
         Dim frm = SyvenorStartTests.Open(True)
         Dim tiles As ucRelayProperties() = M(M(frm, "ucMain1"), "ucRelays1")
         Try
-            Dim texts = SyvenorStartTests.Drive(Sub() Click(frm, "tsbOptions"),
+            Dim texts = Drive(Sub() Click(frm, "tsbOptions"),
                   Sub(f) CType(M(f, "rbnOther"), RadioButton).Checked = True,
                   Sub(f)
                       ' Neither the remote-support program nor the brochure is beside the exe.
